@@ -41,8 +41,8 @@ Partial Public Class frmMain
         End With
     End Sub
 
-    Dim port As New PortConfig
-    Dim data As New DataConfig
+    Friend port As New PortConfig
+    Friend data As New DataConfig
     Dim InitialFileName As String = "Initial" & DataConfig.Model & ".ini"
     Dim bolReadingModule As Boolean = False
     Dim PathInitialFile As String = ""
@@ -50,7 +50,7 @@ Partial Public Class frmMain
     Dim frmAbout1 As New frmAbout
     Dim intTmrDispDelayNow As Integer = -1
 
-    Dim colModules As New Collection   'colection store lists of RAI20...
+    Friend colModules As New Collection   'colection store lists of RAI20...
 
 
     Public Shared Function GetAppPath() As String
@@ -263,37 +263,6 @@ Partial Public Class frmMain
             ShowTssl("Error! Function OpenPort." & ex.Message)
             Return False
         End Try
-    End Function
-
-    Function CheckSum(ByVal strInput As String) As String
-        Dim Sum As Integer
-        Dim SumNot As Integer
-        Dim SumNot2 As String
-        Dim intSumNot As Integer
-        Dim i As Integer
-        Sum = 0
-        ' An odd-length input gets a leading zero so that every pair is a full hex byte. "102" is
-        ' summed as 01 and 02. Any non-hex character makes Convert.ToInt32 throw.
-        If (strInput.Length Mod 2) = 1 Then
-            strInput = "0" & strInput
-        End If
-        Dim cntReq As Integer
-
-        cntReq = strInput.Length / 2
-        For i = 1 To cntReq
-            intSumNot = Convert.ToInt32(strInput.Substring((i - 1) * 2, 2), 16)
-            Sum = intSumNot + Sum
-        Next
-        ' Negating the byte sum in two's complement and keeping the low 8 bits gives a checksum
-        ' that brings the sum of all bytes plus checksum to zero modulo 256. For "0102" the sum is
-        ' 3, the negation is -3, whose low byte is 11111101, returned as "FD".
-        SumNot = (Not Sum) + 1
-        ' A negative Int32 prints as 32 binary digits, so the last 8 are its low byte. A zero sum
-        ' prints as "0", and the padding keeps the Substring at 8 digits. An empty input therefore
-        ' yields "00".
-        SumNot2 = Convert.ToString(SumNot, 2).PadLeft(8, "0"c)
-        intSumNot = Convert.ToByte(SumNot2.Substring(SumNot2.Length - 8), 2)
-        Return Convert.ToString(Hex(intSumNot)).PadLeft(2, "0")
     End Function
 
 End Class

@@ -464,7 +464,7 @@ Partial Public Class frmMain
         Try
             Dim aiSetting As AnalogInput = data.Ai
             '/// Setting: Sensor
-            Me.cmbAiType.SelectedIndex = CByte(data.Ai(clsAiData.enmTypeMode.Setting)) 'CByte is change datatype to Byte
+            Me.cmbAiType.SelectedIndex = CByte(data.Ai(clsAiData.enmTypeMode.Display)) 'CByte is change datatype to Byte
             Me.txtAiName.Text = data.Ai.Name
             Me.txtAiUnit.Text = data.Ai.Unit
             Me.txtAiMaxIn.Text = aiSetting.MaxInStr
@@ -493,7 +493,7 @@ Partial Public Class frmMain
                     Me.txtDspName.Text = aiMonitor.Name
                     Me.txtDspType.Text = aiMonitor.TypeStr
                     ' Monitor type 0 shows dashes for every scaling field.
-                    If aiMonitor(clsAiData.enmTypeMode.Monitor) = 0 Then
+                    If aiMonitor(clsAiData.enmTypeMode.Direct) = 0 Then
                         '/// Monitor: Sensor
                         Me.txtDspUnit.Text = None
                         Me.txtDspMaxIn.Text = None
@@ -510,7 +510,7 @@ Partial Public Class frmMain
                         Me.txtDspMinScal.Text = aiMonitor.MinScalStr
                         Me.txtDspAmbTmp.Text = FormatNumber(data.AmbTmp, 1)
                         ' Rter is shown only for monitor types 20, 21 and 22.
-                        If aiMonitor(clsAiData.enmTypeMode.Monitor) = 21 Or aiMonitor(clsAiData.enmTypeMode.Monitor) = 22 Or aiMonitor(clsAiData.enmTypeMode.Monitor) = 20 Then
+                        If aiMonitor(clsAiData.enmTypeMode.Direct) = 21 Or aiMonitor(clsAiData.enmTypeMode.Direct) = 22 Or aiMonitor(clsAiData.enmTypeMode.Direct) = 20 Then
                             Me.txtDspRter.Text = aiMonitor.RterStr
                         Else
                             Me.txtDspRter.Text = None

@@ -57,6 +57,8 @@ Partial Public Class frmMain
             ' FileMode.Create truncates an existing file at PathInitialFile, which is set in
             ' OpenInitialFile.
             Dim strw As New StreamWriter(New FileStream(PathInitialFile, FileMode.Create))
+            ' OpenSections splits on CRLF, whatever line end the system has.
+            strw.NewLine = vbCrLf
             Try
 
                 With port
@@ -94,101 +96,115 @@ Partial Public Class frmMain
         End Try
     End Function
 
+    ''' <summary>
+    ''' Reads a file as SaveInitialFile and SaveFile write it: its sections, each a clsMajorData
+    ''' keyed by its name. Nothing when the first line or a section name breaks the rule.
+    ''' </summary>
+    Private Function OpenSections(ByVal strPath As String) As Collection
+        Dim strro As New StreamReader(New FileStream(strPath, FileMode.Open))
+        Try
+            Dim strData As String = ""
+            '-----------Check file rule first Line-----------
+            If strro.ReadLine() <> "[ZALDEDOR]" Then
+                strro.Close()
+                Return Nothing
+            End If
+
+            '--------------------------------------------------
+            'Set ro text file
+            strData = strro.ReadToEnd()
+            ' Sections are separated by three CRLFs. A block written as WriteLine(x & vbCrLf)
+            ' ends with two, and the next WriteLine(vbCrLf & "[...]") adds a third. Blocks
+            ' with only two CRLFs between them, like SystemConfig, PortCFG, AiCFG and Ai1 in
+            ' SaveFile, land in one major entry and are split again into minor blocks below.
+            Dim strSplitMajorKey As String() = New String() {vbCrLf & vbCrLf & vbCrLf}
+            Dim strSplitMinorKey As String() = New String() {vbCrLf & vbCrLf}
+            Dim clsMajorCol As New Collection
+            Dim clsMajor As clsMajorData
+            Dim strSplitMajor As String() = strData.Split(strSplitMajorKey, StringSplitOptions.RemoveEmptyEntries)
+            '-----------Section Major and Minor-----------
+            If strSplitMajor.Length <> 0 Then 'array section leng must > 0
+                For Each strRowData As String In strSplitMajor
+                    Dim strStart As Integer = 0
+                    Dim strEnd As Integer = 0
+                    Dim strleng As Integer = 0
+                    'Search Data byte
+                    strStart = strRowData.IndexOf("["c)
+                    ' Returning inside the Try still runs the Finally, so the reader is
+                    ' closed.
+                    If strStart = -1 Then Return Nothing 'ไม่พบเครื่องหมาย "[" 
+                    strStart += 1
+                    strEnd = strRowData.IndexOf("]"c)
+                    If strEnd = -1 Then Return Nothing 'ไม่พบเครื่องหมาย "]"
+                    strleng = strEnd - strStart
+                    'Majir data
+                    Dim strMajor As String = ""
+                    strMajor = strRowData.Substring(strStart, strleng)
+                    clsMajor = New clsMajorData
+                    clsMajor.name = strMajor
+                    ' Collection.Add raises on a duplicate key, so a file that names the same
+                    ' section twice fails the whole open.
+                    clsMajorCol.Add(clsMajor, strMajor)
+                    'Minor data
+                    Dim strMinorSplit() As String = strRowData.Split(strSplitMinorKey, StringSplitOptions.RemoveEmptyEntries)
+                    '--Search Minor name--
+                    If strMinorSplit.Length = 0 Then Exit For
+                    For Each strRowMinor As String In strMinorSplit
+                        Dim strMinorStart As Integer = 0
+                        Dim strMinorEnd As Integer = 0
+                        Dim strMinorleng As Integer = 0
+                        'Search Minor byte
+                        strMinorStart = strRowMinor.IndexOf("["c)
+                        ' This Exit For stops only the current section; blocks after one
+                        ' without brackets are not stored.
+                        If strMinorStart = -1 Then Exit For
+                        strMinorStart += 1
+                        strMinorEnd = strRowMinor.IndexOf("]"c)
+                        If strMinorEnd = -1 Then Exit For
+                        strMinorleng = strMinorEnd - strMinorStart
+                        'Minor data
+                        Dim strMinorName As String = ""
+                        strMinorName = strRowMinor.Substring(strMinorStart, strMinorleng)
+
+                        If strMinorSplit.Length = 1 Then
+                            ' A lone block looks like "[PortCFG]" CRLF "TypCon=1" CRLF ..., so
+                            ' +3 skips the "]" and its CRLF. The CRLF appended here ends the
+                            ' last key, which RdMinor needs in order to find that key.
+                            clsMajor.Minor.Add(strRowMinor.Substring(strMinorEnd + 3) & vbCrLf, strMinorName)
+                        Else
+                            If Array.IndexOf(strMinorSplit, strRowMinor) = 0 Then
+                                ' The first block of a multi-block entry can be a bare header
+                                ' such as "[SystemConfig]" with nothing after "]". It gets
+                                ' just a CRLF, because Substring(strMinorEnd + 3) would throw
+                                ' there.
+                                If strRowMinor.Length - (strMinorEnd + 1) = 0 Then
+                                    clsMajor.Minor.Add(vbCrLf, strMinorName)
+
+                                Else
+                                    clsMajor.Minor.Add(strRowMinor.Substring(strMinorEnd + 1) & vbCrLf, strMinorName)
+                                End If
+                            Else : clsMajor.Minor.Add(strRowMinor.Substring(strMinorEnd + 3) & vbCrLf, strMinorName)
+                            End If
+                        End If
+
+                    Next
+                Next
+            End If
+
+            Return clsMajorCol
+        Finally
+            strro.Close()
+        End Try
+    End Function
+
     'Open File
     Private Function OpenInitialFile() As Boolean
         Try
             Dim tempConfig As New PortConfig
             PathInitialFile = GetAppPath() & "\" & InitialFileName
-            Dim strro As New StreamReader(New FileStream(PathInitialFile, FileMode.Open))
+            Dim clsMajorCol As Collection = OpenSections(PathInitialFile)
+            If clsMajorCol Is Nothing Then Return False
             Try
-                Dim strData As String = ""
-                '-----------Check file rule first Line-----------
-                If strro.ReadLine() <> "[ZALDEDOR]" Then
-                    strro.Close()
-                    Return False
-                End If
-
-                '--------------------------------------------------
-                'Set ro text file
-                strData = strro.ReadToEnd()
-                ' Sections are separated by three CRLFs. A block written as WriteLine(x & vbCrLf)
-                ' ends with two, and the next WriteLine(vbCrLf & "[...]") adds a third. Blocks
-                ' with only two CRLFs between them, like SystemConfig, PortCFG, AiCFG and Ai1 in
-                ' SaveFile, land in one major entry and are split again into minor blocks below.
-                Dim strSplitMajorKey As String() = New String() {vbCrLf & vbCrLf & vbCrLf}
-                Dim strSplitMinorKey As String() = New String() {vbCrLf & vbCrLf}
-                Dim clsMajorCol As New Collection
-                Dim clsMajor As clsMajorData
-                Dim strSplitMajor As String() = strData.Split(strSplitMajorKey, StringSplitOptions.RemoveEmptyEntries)
-                '-----------Section Major and Minor-----------
-                If strSplitMajor.Length <> 0 Then 'array section leng must > 0
-                    For Each strRowData As String In strSplitMajor
-                        Dim strStart As Integer = 0
-                        Dim strEnd As Integer = 0
-                        Dim strleng As Integer = 0
-                        'Search Data byte
-                        strStart = strRowData.IndexOf("["c)
-                        ' Returning inside the Try still runs the Finally, so the reader is
-                        ' closed.
-                        If strStart = -1 Then Return False 'ไม่พบเครื่องหมาย "[" 
-                        strStart += 1
-                        strEnd = strRowData.IndexOf("]"c)
-                        If strEnd = -1 Then Return False 'ไม่พบเครื่องหมาย "]"
-                        strleng = strEnd - strStart
-                        'Majir data
-                        Dim strMajor As String = ""
-                        strMajor = strRowData.Substring(strStart, strleng)
-                        clsMajor = New clsMajorData
-                        clsMajor.name = strMajor
-                        ' Collection.Add raises on a duplicate key, so a file that names the same
-                        ' section twice fails the whole open.
-                        clsMajorCol.Add(clsMajor, strMajor)
-                        'Minor data
-                        Dim strMinorSplit() As String = strRowData.Split(strSplitMinorKey, StringSplitOptions.RemoveEmptyEntries)
-                        '--Search Minor name--
-                        If strMinorSplit.Length = 0 Then Exit For
-                        For Each strRowMinor As String In strMinorSplit
-                            Dim strMinorStart As Integer = 0
-                            Dim strMinorEnd As Integer = 0
-                            Dim strMinorleng As Integer = 0
-                            'Search Minor byte
-                            strMinorStart = strRowMinor.IndexOf("["c)
-                            ' This Exit For stops only the current section; blocks after one
-                            ' without brackets are not stored.
-                            If strMinorStart = -1 Then Exit For
-                            strMinorStart += 1
-                            strMinorEnd = strRowMinor.IndexOf("]"c)
-                            If strMinorEnd = -1 Then Exit For
-                            strMinorleng = strMinorEnd - strMinorStart
-                            'Minor data
-                            Dim strMinorName As String = ""
-                            strMinorName = strRowMinor.Substring(strMinorStart, strMinorleng)
-
-                            If strMinorSplit.Length = 1 Then
-                                ' A lone block looks like "[PortCFG]" CRLF "TypCon=1" CRLF ..., so
-                                ' +3 skips the "]" and its CRLF. The CRLF appended here ends the
-                                ' last key, which RdMinor needs in order to find that key.
-                                clsMajor.Minor.Add(strRowMinor.Substring(strMinorEnd + 3) & vbCrLf, strMinorName)
-                            Else
-                                If Array.IndexOf(strMinorSplit, strRowMinor) = 0 Then
-                                    ' The first block of a multi-block entry can be a bare header
-                                    ' such as "[SystemConfig]" with nothing after "]". It gets
-                                    ' just a CRLF, because Substring(strMinorEnd + 3) would throw
-                                    ' there.
-                                    If strRowMinor.Length - (strMinorEnd + 1) = 0 Then
-                                        clsMajor.Minor.Add(vbCrLf, strMinorName)
-
-                                    Else
-                                        clsMajor.Minor.Add(strRowMinor.Substring(strMinorEnd + 1) & vbCrLf, strMinorName)
-                                    End If
-                                Else : clsMajor.Minor.Add(strRowMinor.Substring(strMinorEnd + 3) & vbCrLf, strMinorName)
-                                End If
-                            End If
-
-                        Next
-                    Next
-                End If
-
                 '-----------read Common Major section-----------
                 Dim strCommon As String = ""
                 ' Item raises when the Common section or block is missing, and the outer Catch
@@ -221,8 +237,6 @@ Partial Public Class frmMain
             Catch ex As Exception
                 ShowTssl("Error! can't Open InitialFile")
                 Return False
-            Finally
-                strro.Close()
             End Try
         Catch ex As Exception
             ShowTssl("Error! can't Open InitialFile")
@@ -421,6 +435,7 @@ Partial Public Class frmMain
             SaveDialog.Filter = DataConfig.Model & " ( *.rai20 )|*.rai20"
             If SaveDialog.ShowDialog = DialogResult.OK Then
                 Dim strw As New StreamWriter(New FileStream(SaveDialog.FileName, FileMode.Create))
+                strw.NewLine = vbCrLf
                 Try
                     With data.PortConfig
                         'Section info File
@@ -482,6 +497,57 @@ Partial Public Class frmMain
             End If
         Catch ex As Exception
             ShowTssl("Error! Func SaveFile : " & ex.ToString)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Opens a file written by SaveFile into data.PortConfig and data.Ai. The type comes first,
+    ''' since its setter loads the type's defaults, and MaxIn and MinIn before Span, Zero and Bias,
+    ''' which their setters clear. Cancelling returns True, as in SaveFile.
+    ''' </summary>
+    Private Function OpenFile() As Boolean
+        Try
+            OpenDialog.Filter = DataConfig.Model & " ( *.rai20 )|*.rai20"
+            If OpenDialog.ShowDialog <> DialogResult.OK Then
+                ShowTssl("Cancel by user.")
+                Return True
+            End If
+            Dim clsMajorCol As Collection = OpenSections(OpenDialog.FileName)
+            If clsMajorCol Is Nothing Then Return False
+            Dim strCommon As String = CType(CType(clsMajorCol.Item("Common"), clsMajorData).Minor.Item("Common"), String)
+            If DataConfig.Model <> RdMinor(strCommon, "Model") Then Return False
+            If RdMinor(strCommon, "FileType") <> "ProgramConfig" Then Return False
+            ' PortCFG, AiCFG and Ai1 follow SystemConfig with two CRLFs, so they are its blocks.
+            Dim clsSystem As clsMajorData = CType(clsMajorCol.Item("SystemConfig"), clsMajorData)
+            strCommon = CType(clsSystem.Minor.Item("PortCFG"), String)
+            With data.PortConfig
+                .StationNo = Byte.Parse(RdMinor(strCommon, "StationNo"))
+                .BaudRate = CType(Integer.Parse(RdMinor(strCommon, "BaudRate")), PortConfig.enmBaudRate)
+                .DataBit = CType(Integer.Parse(RdMinor(strCommon, "DataBit")), PortConfig.enmDataLength)
+                .Parity = CType(Integer.Parse(RdMinor(strCommon, "Parity")), PortConfig.enmParity)
+                .StopBit = CType(Integer.Parse(RdMinor(strCommon, "StopBit")), PortConfig.enmStopBit)
+                .Protocol = CType(Integer.Parse(RdMinor(strCommon, "Protocol")), PortConfig.enmProtocol)
+            End With
+            strCommon = CType(clsSystem.Minor.Item("Ai1"), String)
+            With data.Ai
+                .Type(clsAiData.enmTypeMode.Direct) = Byte.Parse(RdMinor(strCommon, "Type"))
+                .Name = clsFunc.DeCodeStr(RdMinor(strCommon, "Name"))
+                .Unit = clsFunc.DeCodeStr(RdMinor(strCommon, "Unit"))
+                .Point = Byte.Parse(RdMinor(strCommon, "Point"))
+                .MaxIn = Single.Parse(RdMinor(strCommon, "MaxIn"))
+                .MinIn = Single.Parse(RdMinor(strCommon, "MinIn"))
+                .MaxScal = Single.Parse(RdMinor(strCommon, "MaxScale"))
+                .MinScal = Single.Parse(RdMinor(strCommon, "MinScale"))
+                .Span = Single.Parse(RdMinor(strCommon, "Span"))
+                .Zero = Single.Parse(RdMinor(strCommon, "Zero"))
+                .Bias = Single.Parse(RdMinor(strCommon, "Bias"))
+                .Rterminator = Single.Parse(RdMinor(strCommon, "Rterminator"))
+            End With
+            ShowTssl("Successful. Open File complete.")
+            Return True
+        Catch ex As Exception
+            ShowTssl("Error! Func OpenFile : " & ex.Message)
             Return False
         End Try
     End Function
@@ -605,7 +671,7 @@ Partial Public Class frmMain
                 strWriteData = clsFunc.StrToHex(.Ai.Name, 12)
                 strWriteData += clsFunc.StrToHex(.Ai.Unit, 10)
                 strWriteData += clsFunc.BytToHex(.Ai.Point)
-                strWriteData += clsFunc.BytToHex(.Ai.Type(clsAiData.enmTypeMode.Current))
+                strWriteData += clsFunc.BytToHex(.Ai.Type(clsAiData.enmTypeMode.Module_))
                 strWriteData += clsFunc.SngToHex(.Ai.MaxIn)
                 strWriteData += clsFunc.SngToHex(.Ai.MinIn)
                 strWriteData += clsFunc.SngToHex(.Ai.MaxScal)
@@ -622,6 +688,61 @@ Partial Public Class frmMain
             End With
             Return True
         Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Reads the module's identity, its RS-485 settings, its analog input and the ambient
+    ''' temperature into data, and its version and serial number into the About box. False when a
+    ''' read gets no answer.
+    ''' </summary>
+    Public Function ReadModuleConfig() As Boolean
+        Try
+            Dim strText As String
+            strText = SendCommand("R", "01000014", -1, -1)
+            If strText = "" Then Return False
+            frmAbout1.lblProductver.Text = clsFunc.HexSubStr(strText, 0, 8)
+            frmAbout1.lblSerialNum.Text = clsFunc.HexSubStr(strText, 8, 12)
+
+            strText = SendCommand("R", "011C0006", -1, -1)
+            If strText = "" Then Return False
+            With data.PortConfig
+                .StationNo = clsFunc.HexSubInt(strText, 0, 1)
+                .BaudRate = clsFunc.HexSubInt(strText, 1, 1)
+                .DataBit = clsFunc.HexSubInt(strText, 2, 1)
+                .Parity = clsFunc.HexSubInt(strText, 3, 1)
+                .StopBit = clsFunc.HexSubInt(strText, 4, 1)
+                .Protocol = clsFunc.HexSubInt(strText, 5, 1)
+            End With
+
+            ' Same layout as SetModAll writes. The type's setter loads its defaults, so it comes
+            ' before the values it resets, and MaxIn and MinIn before Span, Zero and Bias.
+            strText = CropSendCommand("R", data.Ai.StartAddressStr & "0038", 255)
+            If strText = "Fail" Then Return False
+            With data.Ai
+                .Type(clsAiData.enmTypeMode.Module_) = clsFunc.HexSubInt(strText, 23, 1)
+                .Name = clsFunc.HexSubStr(strText, 0, 12)
+                .Unit = clsFunc.HexSubStr(strText, 12, 10)
+                .Point = clsFunc.HexSubInt(strText, 22, 1)
+                .MaxIn = clsFunc.HexSubSng(strText, 24, 4)
+                .MinIn = clsFunc.HexSubSng(strText, 28, 4)
+                .MaxScal = clsFunc.HexSubSng(strText, 32, 4)
+                .MinScal = clsFunc.HexSubSng(strText, 36, 4)
+                .Rterminator = clsFunc.HexSubSng(strText, 40, 4)
+                .Span = clsFunc.HexSubSng(strText, 44, 4)
+                .Zero = clsFunc.HexSubSng(strText, 48, 4)
+                .Bias = clsFunc.HexSubSng(strText, 52, 4)
+                ' The monitor shows the value with the module's own decimals.
+                .UpdatePointOld()
+            End With
+
+            strText = SendCommand("R", "0F040004", -1, -1)
+            If strText = "" Then Return False
+            data.AmbTmp = clsFunc.HexSubSng(strText, 0, 4)
+            Return True
+        Catch ex As Exception
+            ShowTssl("Error! Func ReadModuleConfig : " & ex.Message)
             Return False
         End Try
     End Function

@@ -294,6 +294,27 @@ Partial Public Class frmMain
 
     End Sub
 
+    ''' <summary>
+    ''' Raised only by the user's choice, not when RefreshControl sets the index. A header row
+    ''' moves on to its first type; the type's setter loads that type's defaults.
+    ''' </summary>
+    Private Sub cmbAiType_SelectionChangeCommitted(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbAiType.SelectionChangeCommitted
+        cmbAiTypeChangeSelectedIndex()
+        With data.Ai
+            .Type(clsAiData.enmTypeMode.Display) = CByte(cmbAiType.SelectedIndex)
+            txtAiUnit.Text = .Unit
+            txtAiMaxIn.Text = .MaxInStr
+            txtAiMinIn.Text = .MinInStr
+            txtAiMaxScal.Text = .MaxScalStr
+            txtAiMinScal.Text = .MinScalStr
+            .RefreshAllNud()
+            txtAiRter.Text = .RterStr
+            lblAiSpan.Text = .SpanStr
+            lblAiZero.Text = .ZeroStr
+            lblAiBias.Text = .BiasStr
+        End With
+    End Sub
+
     Private Sub txtAiMaxIn_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAiMaxIn.LostFocus
         With data.Ai
             Dim chk As Single

@@ -1,0 +1,35 @@
+Option Strict On
+Option Explicit On
+
+Namespace My.Resources
+
+    ''' <summary>
+    ''' The program's own images, from My Project\Resources.resx.
+    ''' </summary>
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module Resources
+
+        Private resourceMan As Global.System.Resources.ResourceManager
+
+        Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+            Get
+                If Object.ReferenceEquals(resourceMan, Nothing) Then
+                    resourceMan = New Global.System.Resources.ResourceManager("RAI20.Resources", GetType(Resources).Assembly)
+                End If
+                Return resourceMan
+            End Get
+        End Property
+
+        Friend ReadOnly Property PngCon() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("PngCon"), System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property PngDiscon() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("PngDiscon"), System.Drawing.Bitmap)
+            End Get
+        End Property
+    End Module
+End Namespace
