@@ -173,7 +173,7 @@ Public Class AnalogInput
             ElseIf Mode = enmTypeMode.Direct Then
                 ' Direct mode stores the code as it is. 0 to 22 is the full stored range that the
                 ' other two modes map onto.
-                If value >= 0 And value <= 22 Then m_Type = value Else : MessageBox.Show("Error! Property Ai.Type : Set value (DirectMode) Out Of Range = " & value.ToString, strErrTitle, MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Property
+                If value >= 0 And value <= 22 Then m_Type = value Else MessageBox.Show("Error! Property Ai.Type : Set value (DirectMode) Out Of Range = " & value.ToString, strErrTitle, MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Property
             ElseIf Mode = enmTypeMode.Module_ Then
                 ' Module values in the gaps (8 to 19, 23 to 29 and so on) are rejected with a
                 ' message.

@@ -86,7 +86,6 @@ Partial Class frmAiCalibrate
         Me.nudZero.Name = "nudZero"
         Me.nudZero.Size = New System.Drawing.Size(160, 20)
         Me.nudZero.TabIndex = 3
-        Me.nudZero.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'nudSpan
         '
@@ -94,7 +93,6 @@ Partial Class frmAiCalibrate
         Me.nudSpan.Name = "nudSpan"
         Me.nudSpan.Size = New System.Drawing.Size(160, 20)
         Me.nudSpan.TabIndex = 5
-        Me.nudSpan.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'nudBias
         '
@@ -102,7 +100,6 @@ Partial Class frmAiCalibrate
         Me.nudBias.Name = "nudBias"
         Me.nudBias.Size = New System.Drawing.Size(160, 20)
         Me.nudBias.TabIndex = 7
-        Me.nudBias.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'lblStatus
         '

@@ -32,7 +32,7 @@ Partial Class frmSelectStation
         Me.Label1.Location = New System.Drawing.Point(12, 12)
         Me.Label1.Name = "Label1"
         Me.Label1.TabIndex = 0
-        Me.Label1.Text = "More than one module answered the scan. Please select one."
+        Me.Label1.Text = "Stations found. Please select one :"
         '
         'cmbSelect
         '
@@ -68,7 +68,7 @@ Partial Class frmSelectStation
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.btnCancel
-        Me.ClientSize = New System.Drawing.Size(290, 103)
+        Me.ClientSize = New System.Drawing.Size(290, 120)
         Me.ControlBox = False
         Me.Controls.Add(Me.btnCancel)
         Me.Controls.Add(Me.btnOK)
