@@ -9,12 +9,17 @@
 set -euo pipefail
 top=$(cd "$(dirname "$0")" && pwd)
 run=$top/run
-[ "${1:-}" = test ] && run=$top/run/test && rm -rf "$run"
+if [ "${1:-}" = test ]; then
+    run=$top/run/test RAI20_INPUT=12 RAI20_AMBIENT=25 RAI20_SECOND_USB=
+    rm -rf "$run"
+    # The uninstall test starts \msiexec.exe, which MONO_IOMAP=all finds at /msiexec.exe.
+    ln -sf "$run/stubs/msiexec.exe" /msiexec.exe
+fi
 mkdir -p "$run/stubs"
 
-dotnet build -nologo -v q "$top/src/RAI20.vbproj" -o "$run" >/dev/null
-dotnet build -nologo -v q "$top/stubs/RAI20Module/RAI20Module.vbproj" -o "$run/stubs" >/dev/null
-dotnet build -nologo -v q "$top/stubs/msiexec/msiexec.vbproj" -o "$run/stubs" >/dev/null
+dotnet build -nologo -v q -clp:ErrorsOnly "$top/src/RAI20.vbproj" -o "$run"
+dotnet build -nologo -v q -clp:ErrorsOnly "$top/stubs/RAI20Module/RAI20Module.vbproj" -o "$run/stubs"
+dotnet build -nologo -v q -clp:ErrorsOnly "$top/stubs/msiexec/msiexec.vbproj" -o "$run/stubs"
 gcc -shared -fPIC -o "$run/stubs/ptyfix.so" "$top/stubs/ptyfix.c" -ldl
 
 cd "$run"

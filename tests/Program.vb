@@ -74,4 +74,63 @@ Module Program
     Public Function Field(ByVal target As Object, ByVal name As String) As Object
         Return target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
     End Function
+    ''' <summary>
+    ''' Runs a handler that opens modal dialogs, answering each dialog as a user would: Answer gets
+    ''' every modal form that opens (message boxes included) and must close it.
+    ''' </summary>
+    Public Sub Answering(ByVal Answer As Action(Of Form), ByVal action As Action)
+        Dim timer As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each dialog As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If dialog.Modal AndAlso dialog.Visible Then Answer(dialog)
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Dispose()
+        End Try
+    End Sub
+
+    Public Sub Answering(ByVal result As DialogResult, ByVal action As Action)
+        Answering(Sub(dialog) dialog.DialogResult = result, action)
+    End Sub
+
+    ''' <summary>
+    ''' The button of a dialog whose text (without its access key) is Text, such as a file
+    ''' dialog's Save.
+    ''' </summary>
+    Public Function FindButton(ByVal parent As Control, ByVal text As String) As Button
+        For Each child As Control In parent.Controls
+            If TypeOf child Is Button AndAlso child.Text.Replace("&", "") = text Then Return child
+            Dim found As Button = FindButton(child, text)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+
+    Public ReadOnly Property Connect1() As frmConnect
+        Get
+            Return Field(Main, "frmConnect1")
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Connects as the toolbar's Connect does: over USB, or over the serial line COM1 at Station.
+    ''' </summary>
+    Public Sub Connect(ByVal serial As Boolean, Optional ByVal station As String = "01")
+        If Main.tsbCon.Text = "Disconnect" Then Invoke(Main, "tsbCon_Click", Nothing, Nothing)
+        Connect1.cmbTypCon.SelectedIndex = If(serial, 1, 0)
+        Connect1.cmbComm.Items.Clear()
+        Connect1.cmbComm.Items.Add("1")
+        Connect1.cmbComm.SelectedIndex = 0
+        Connect1.cmbStation.Text = station
+        Connect1.cmbBaudRate.SelectedIndex = 1
+        Connect1.cmbDataBit.SelectedIndex = 0
+        Connect1.cmbParity.SelectedIndex = 0
+        Connect1.cmbStopBit.SelectedIndex = 0
+        Connect1.txtTMOut.Text = "1.00"
+        Invoke(Main, "tsbCon_Click", Nothing, Nothing)
+    End Sub
 End Module
