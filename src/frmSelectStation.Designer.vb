@@ -32,7 +32,7 @@ Partial Class frmSelectStation
         Me.Label1.Location = New System.Drawing.Point(12, 12)
         Me.Label1.Name = "Label1"
         Me.Label1.TabIndex = 0
-        Me.Label1.Text = "Stations found. Please select one :"
+        Me.Label1.Text = "Please select one module :"
         '
         'cmbSelect
         '

@@ -7,15 +7,18 @@ Public Class frmSelectStation
     Private Sub frmSelectStation_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Text &= " - " & frmMain.ProgramName
         cmbSelect.Items.Clear()
-        For Each ModuleConfig As PortConfig In frmMain.colModules
-            With ModuleConfig
-                cmbSelect.Items.Add("Station " & .StationNoHex & "," & .BaudRateStr & "," & .DataBitStr & "," & .ParityStr & "," & .StopBitStr)
-            End With
+        For Each entry As String In Entries()
+            cmbSelect.Items.Add(entry)
         Next
         cmbSelect.SelectedIndex = 0
     End Sub
 
-    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+    Protected Overridable Function Entries() As IEnumerable(Of String)
+        Return From ModuleConfig As PortConfig In frmMain.colModules
+               Select "Station " & ModuleConfig.StationNoHex & "," & ModuleConfig.BaudRateStr & "," & ModuleConfig.DataBitStr & "," & ModuleConfig.ParityStr & "," & ModuleConfig.StopBitStr
+    End Function
+
+    Protected Overridable Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 End Class
