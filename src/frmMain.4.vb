@@ -204,40 +204,35 @@ Partial Public Class frmMain
             PathInitialFile = GetAppPath() & "\" & InitialFileName
             Dim clsMajorCol As Collection = OpenSections(PathInitialFile)
             If clsMajorCol Is Nothing Then Return False
-            Try
-                '-----------read Common Major section-----------
-                Dim strCommon As String = ""
-                ' Item raises when the Common section or block is missing, and the outer Catch
-                ' turns that into False.
-                strCommon = CType(CType(clsMajorCol.Item("Common"), clsMajorData).Minor.Item("Common"), String)
-                ' Both Model and FileType must match, so a ProgramConfig file written by SaveFile
-                ' is rejected here.
-                If DataConfig.Model <> RdMinor(strCommon, "Model") Then Return False
-                If RdMinor(strCommon, "FileType") <> "InitialFile" Then Return False
-                '-----------read Section PortConfig-----------
-                strCommon = CType(CType(clsMajorCol.Item("PortCFG"), clsMajorData).Minor.Item("PortCFG"), String)
-                'read Comnetion Typ
-                With tempConfig
-                    ' A missing key gives "" from RdMinor and Parse throws on it; Byte.Parse also
-                    ' throws above 255. Either way the method returns False.
-                    .TypCon = CType(Integer.Parse(RdMinor(strCommon, "TypCon")), PortConfig.enmTypCon)
-                    .Comm = Byte.Parse(RdMinor(strCommon, "Comm"))
-                    .TMOut = Double.Parse(RdMinor(strCommon, "TMOut"))
-                    .StationNo = Byte.Parse(RdMinor(strCommon, "StationNo"))
-                    .BaudRate = CType(Integer.Parse(RdMinor(strCommon, "BaudRate")), PortConfig.enmBaudRate)
-                    .DataBit = CType(Integer.Parse(RdMinor(strCommon, "DataBit")), PortConfig.enmDataLength)
-                    .Parity = CType(Integer.Parse(RdMinor(strCommon, "Parity")), PortConfig.enmParity)
-                    .StopBit = CType(Integer.Parse(RdMinor(strCommon, "StopBit")), PortConfig.enmStopBit)
-                    .Protocol = CType(Integer.Parse(RdMinor(strCommon, "Protocol")), PortConfig.enmProtocol)
-                End With
-                ' port is replaced only after every field has parsed, so a failed open leaves the
-                ' previous settings in place.
-                port = tempConfig
-                Return True
-            Catch ex As Exception
-                ShowTssl("Error! can't Open InitialFile")
-                Return False
-            End Try
+            '-----------read Common Major section-----------
+            Dim strCommon As String = ""
+            ' Item raises when the Common section or block is missing, and the outer Catch
+            ' turns that into False.
+            strCommon = CType(CType(clsMajorCol.Item("Common"), clsMajorData).Minor.Item("Common"), String)
+            ' Both Model and FileType must match, so a ProgramConfig file written by SaveFile
+            ' is rejected here.
+            If DataConfig.Model <> RdMinor(strCommon, "Model") Then Return False
+            If RdMinor(strCommon, "FileType") <> "InitialFile" Then Return False
+            '-----------read Section PortConfig-----------
+            strCommon = CType(CType(clsMajorCol.Item("PortCFG"), clsMajorData).Minor.Item("PortCFG"), String)
+            'read Comnetion Typ
+            With tempConfig
+                ' A missing key gives "" from RdMinor and Parse throws on it; Byte.Parse also
+                ' throws above 255. Either way the method returns False.
+                .TypCon = CType(Integer.Parse(RdMinor(strCommon, "TypCon")), PortConfig.enmTypCon)
+                .Comm = Byte.Parse(RdMinor(strCommon, "Comm"))
+                .TMOut = Double.Parse(RdMinor(strCommon, "TMOut"))
+                .StationNo = Byte.Parse(RdMinor(strCommon, "StationNo"))
+                .BaudRate = CType(Integer.Parse(RdMinor(strCommon, "BaudRate")), PortConfig.enmBaudRate)
+                .DataBit = CType(Integer.Parse(RdMinor(strCommon, "DataBit")), PortConfig.enmDataLength)
+                .Parity = CType(Integer.Parse(RdMinor(strCommon, "Parity")), PortConfig.enmParity)
+                .StopBit = CType(Integer.Parse(RdMinor(strCommon, "StopBit")), PortConfig.enmStopBit)
+                .Protocol = CType(Integer.Parse(RdMinor(strCommon, "Protocol")), PortConfig.enmProtocol)
+            End With
+            ' port is replaced only after every field has parsed, so a failed open leaves the
+            ' previous settings in place.
+            port = tempConfig
+            Return True
         Catch ex As Exception
             ShowTssl("Error! can't Open InitialFile")
             Return False
