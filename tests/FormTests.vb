@@ -42,22 +42,23 @@ Public Class FormTests
     ''' </summary>
     <Fact>
     Public Sub SetupFormatsTimeOutAndStationAndOkKeepsThem()
-        OnUi(Sub()
-                 Connect1.txtTMOut.Text = "1.5"
-                 Invoke(Connect1, "txtTMOut_LostFocus", Nothing, Nothing)
-                 Assert.Equal("1.50", Connect1.txtTMOut.Text)
-                 Connect1.cmbStation.SelectedIndex = -1
-                 Connect1.cmbStation.Text = "a"
-                 Invoke(Connect1, "cmbStation_LostFocus", Nothing, Nothing)
-                 Assert.Equal("0A", Connect1.cmbStation.Text)
-                 Connect1.txtTMOut.Text = "20"
-                 Answering(DialogResult.OK, Sub() Invoke(Connect1, "txtTMOut_LostFocus", Nothing, Nothing))
-                 Assert.Equal(FormatNumber(Main.port.TMOut, 2), Connect1.txtTMOut.Text)
-                 Connect1.txtTMOut.Text = "1.50"
-                 Invoke(Connect1, "OK_Button_Click", Nothing, Nothing)
-                 Assert.Equal(1.5, Main.port.TMOut)
-                 Assert.Equal(10, Main.port.StationNo)
-             End Sub)
+        OnUi(Sub() OnSetup(Sub(dialog) dialog.DialogResult = DialogResult.OK,
+                           Sub()
+                               Connect1.txtTMOut.Text = "1.5"
+                               Invoke(Connect1, "txtTMOut_LostFocus", Nothing, Nothing)
+                               Assert.Equal("1.50", Connect1.txtTMOut.Text)
+                               Connect1.cmbStation.SelectedIndex = -1
+                               Connect1.cmbStation.Text = "a"
+                               Invoke(Connect1, "cmbStation_LostFocus", Nothing, Nothing)
+                               Assert.Equal("0A", Connect1.cmbStation.Text)
+                               Connect1.txtTMOut.Text = "20"
+                               Invoke(Connect1, "txtTMOut_LostFocus", Nothing, Nothing)
+                               Assert.Equal(FormatNumber(Main.port.TMOut, 2), Connect1.txtTMOut.Text)
+                               Connect1.txtTMOut.Text = "1.50"
+                               Invoke(Connect1, "OK_Button_Click", Nothing, Nothing)
+                               Assert.Equal(1.5, Main.port.TMOut)
+                               Assert.Equal(10, Main.port.StationNo)
+                           End Sub))
     End Sub
 
     <Fact>

@@ -52,8 +52,8 @@ Public Class ModuleTests
                  options.SortMinMax()
                  options.Baudrates.Clear()
                  options.Baudrates.Add(1)
-                 Answering(Sub(dialog) If Not TypeOf dialog Is frmScan Then dialog.DialogResult = DialogResult.OK,
-                           Sub() Invoke(Connect1, "btnScan_Click", Nothing, Nothing))
+                 OnSetup(Sub(dialog) If Not TypeOf dialog Is frmScan Then dialog.DialogResult = DialogResult.OK,
+                         Sub() Invoke(Connect1, "btnScan_Click", Nothing, Nothing))
                  Assert.Equal(1, Main.colModules.Count)
                  Assert.Equal(1, Main.port.StationNo)
                  Assert.Equal("Disconnect", Main.tsbCon.Text)

@@ -110,6 +110,35 @@ Module Program
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' Works in the Setup dialog while Communication &gt; Setup shows it, as a user does: Action runs
+    ''' on the open dialog, Answer gets the other modal forms, and the dialog is closed afterwards
+    ''' if Action left it open.
+    ''' </summary>
+    Public Sub OnSetup(ByVal answer As Action(Of Form), ByVal action As Action)
+        Dim state As Integer = 0
+        Dim failure As Exception = Nothing
+        Answering(Sub(dialog)
+                      If dialog IsNot Connect1 Then
+                          answer(dialog)
+                      ElseIf state = 0 Then
+                          state = 1
+                          Connect1.BeginInvoke(New Action(Sub()
+                                                              Try
+                                                                  action()
+                                                              Catch ex As Exception
+                                                                  failure = ex
+                                                              End Try
+                                                              state = 2
+                                                          End Sub))
+                      ElseIf state = 2 Then
+                          dialog.DialogResult = DialogResult.Cancel
+                      End If
+                  End Sub,
+                  Sub() Invoke(Main, "tsmiSetup_Click", Nothing, Nothing))
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
     Public ReadOnly Property Connect1() As frmConnect
         Get
             Return Field(Main, "frmConnect1")
