@@ -222,13 +222,8 @@ Partial Public Class frmMain
                 .TypCon = CType(Integer.Parse(RdMinor(strCommon, "TypCon")), PortConfig.enmTypCon)
                 .Comm = Byte.Parse(RdMinor(strCommon, "Comm"))
                 .TMOut = Double.Parse(RdMinor(strCommon, "TMOut"))
-                .StationNo = Byte.Parse(RdMinor(strCommon, "StationNo"))
-                .BaudRate = CType(Integer.Parse(RdMinor(strCommon, "BaudRate")), PortConfig.enmBaudRate)
-                .DataBit = CType(Integer.Parse(RdMinor(strCommon, "DataBit")), PortConfig.enmDataLength)
-                .Parity = CType(Integer.Parse(RdMinor(strCommon, "Parity")), PortConfig.enmParity)
-                .StopBit = CType(Integer.Parse(RdMinor(strCommon, "StopBit")), PortConfig.enmStopBit)
-                .Protocol = CType(Integer.Parse(RdMinor(strCommon, "Protocol")), PortConfig.enmProtocol)
             End With
+            RdPortCFG(strCommon, tempConfig)
             ' port is replaced only after every field has parsed, so a failed open leaves the
             ' previous settings in place.
             port = tempConfig
@@ -516,14 +511,7 @@ Partial Public Class frmMain
             ' PortCFG, AiCFG and Ai1 follow SystemConfig with two CRLFs, so they are its blocks.
             Dim clsSystem As clsMajorData = CType(clsMajorCol.Item("SystemConfig"), clsMajorData)
             strCommon = CType(clsSystem.Minor.Item("PortCFG"), String)
-            With data.PortConfig
-                .StationNo = Byte.Parse(RdMinor(strCommon, "StationNo"))
-                .BaudRate = CType(Integer.Parse(RdMinor(strCommon, "BaudRate")), PortConfig.enmBaudRate)
-                .DataBit = CType(Integer.Parse(RdMinor(strCommon, "DataBit")), PortConfig.enmDataLength)
-                .Parity = CType(Integer.Parse(RdMinor(strCommon, "Parity")), PortConfig.enmParity)
-                .StopBit = CType(Integer.Parse(RdMinor(strCommon, "StopBit")), PortConfig.enmStopBit)
-                .Protocol = CType(Integer.Parse(RdMinor(strCommon, "Protocol")), PortConfig.enmProtocol)
-            End With
+            RdPortCFG(strCommon, data.PortConfig)
             strCommon = CType(clsSystem.Minor.Item("Ai1"), String)
             With data.Ai
                 .Type(clsAiData.enmTypeMode.Direct) = Byte.Parse(RdMinor(strCommon, "Type"))
@@ -546,6 +534,20 @@ Partial Public Class frmMain
             Return False
         End Try
     End Function
+
+    ''' <summary>
+    ''' The RS-485 keys of a PortCFG block, which SaveInitialFile and SaveFile both write.
+    ''' </summary>
+    Private Sub RdPortCFG(ByVal strMinor As String, ByVal config As PortConfig)
+        With config
+            .StationNo = Byte.Parse(RdMinor(strMinor, "StationNo"))
+            .BaudRate = CType(Integer.Parse(RdMinor(strMinor, "BaudRate")), PortConfig.enmBaudRate)
+            .DataBit = CType(Integer.Parse(RdMinor(strMinor, "DataBit")), PortConfig.enmDataLength)
+            .Parity = CType(Integer.Parse(RdMinor(strMinor, "Parity")), PortConfig.enmParity)
+            .StopBit = CType(Integer.Parse(RdMinor(strMinor, "StopBit")), PortConfig.enmStopBit)
+            .Protocol = CType(Integer.Parse(RdMinor(strMinor, "Protocol")), PortConfig.enmProtocol)
+        End With
+    End Sub
 
     'Read data in minor write read
     Private Function RdMinor(ByVal strMinor As String, ByVal strProperty As String) As String
