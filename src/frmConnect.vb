@@ -105,6 +105,7 @@ Public Class frmConnect
     Private Sub btnOption_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOption.Click
         Dim frmDlg As New frmScanOption(DataScanOpt)
         frmDlg.ShowDialog()
+        frmDlg.Dispose()
     End Sub
 
     Private Sub trvStation_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles trvStation.NodeMouseDoubleClick
@@ -244,6 +245,7 @@ Public Class frmConnect
             For Each strKey As String In ListPort
                 Me.cmbComm.Items.Add(myRegistryKey.GetValue(strKey).ToString.Substring(3))
             Next
+            myRegistryKey.Close()
         Catch ex As Exception
             frmMain.ShowTssl("Error! Sub showCmbComm : " & ex.Message)
             Exit Sub
@@ -312,6 +314,7 @@ Public Class frmConnect
                 frmMain.DisplayConON(True)
                 Me.Close()
             End If
+            frmScan.Dispose()
         Catch ex As Exception
             frmMain.ShowTssl("Error! btnScan_Click : " & ex.Message)
         Finally

@@ -128,7 +128,7 @@ Partial Public Class frmMain
                     Err.Raise(5000, , "TimeOut Error")
                     ToolStripStatusLabel3.Text = ToolStripStatusLabel3.Text & "Receive(Time Out or Not Response) "
                     Exit Try
-                Else
+                ElseIf strFinal <> "" Then
                     ' Drops the trailing CR that ended the reply.
                     strFinal = strFinal.Substring(0, strFinal.Length - 1)
                 End If
@@ -194,7 +194,7 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Same framing, timeout handling and reply parsing as SendCommand, except that the receive
-    ''' loop does not call Application.DoEvents.
+    ''' loop does not call Application.DoEvents, so it times the wait itself.
     ''' </summary>
     Public Function SendCommandCal(ByVal strType As String, ByVal strOut As String, Optional ByVal intStation As Integer = -1, Optional ByVal intTmOut As Integer = -1) As String
         'str: R(Read) or W(Write) or Space(Command)
@@ -275,6 +275,9 @@ Partial Public Class frmMain
                 End If
 
                 '/// Recieve Data
+                ' With no DoEvents, Timer1's Tick cannot run here, so the loop times the silence
+                ' after the last received chunk itself, on Timer1's interval.
+                Dim swSilence As Stopwatch = Stopwatch.StartNew()
                 Do Until (timeOutFlag)
                     strRead = SerialPort1.ReadExisting
                     strFinal = strFinal & strRead
@@ -282,8 +285,10 @@ Partial Public Class frmMain
                         Timer1.Enabled = True
                     Else
                         Timer1.Enabled = False
+                        swSilence.Restart()
                     End If
                     If strRead.EndsWith(strOutput) Then Exit Do
+                    If swSilence.ElapsedMilliseconds >= Timer1.Interval Then timeOutFlag = True
                 Loop
 
                 Timer1.Enabled = False
@@ -292,7 +297,7 @@ Partial Public Class frmMain
                     Err.Raise(5000, , "TimeOut Error")
                     ToolStripStatusLabel3.Text = ToolStripStatusLabel3.Text & "Receive(Time Out or Not Response) "
                     Exit Try
-                Else
+                ElseIf strFinal <> "" Then
                     strFinal = strFinal.Substring(0, strFinal.Length - 1)
                 End If
 

@@ -226,6 +226,7 @@ Public Class frmScan
 
         If frmMain.colModules.Count > 1 Then
             If frmSelectStation1.ShowDialog = Windows.Forms.DialogResult.Cancel Then
+                If frmMain.SerialPort1.IsOpen Then frmMain.SerialPort1.Close()
                 frmMain.ShowTssl("Module isn't connect. Cancel by User.")
                 Return False
             Else

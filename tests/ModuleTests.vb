@@ -133,7 +133,9 @@ Public Class ModuleTests
     ''' <summary>
     ''' Module > Calibration > Ai writes the differing configuration first; raising Zero in the
     ''' dialog writes it to the module, which moves the reading (low end 4 + 1, so 12 reads
-    ''' 4 + 7 * 16 / 15), and the labels show it after; the module then holds the same values.
+    ''' 4 + 7 * 16 / 15), and the labels show it after; the module then holds the same values. When
+    ''' the module does not answer (the serial line at a station where none is), the calibration's
+    ''' read gives up on the set time-out (1 s); the watchdog only ends a wait long past it.
     ''' </summary>
     <Fact>
     Public Sub CalibrationWritesZeroAndMovesTheReading()
@@ -154,6 +156,16 @@ Public Class ModuleTests
                  Assert.Equal("11.467", reading)
                  Assert.Equal("1.000", Main.lblAiZero.Text)
                  Assert.True(Main.data.Ai.IsSameAi(True))
+
+                 Connect(True, "01")
+                 Dim program As frmMain = Main
+                 program.port.StationNo = 7
+                 Dim watch As Stopwatch = Stopwatch.StartNew()
+                 Using watchdog As New Threading.Timer(Sub(state) GetType(frmMain).GetField("timeOutFlag", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(program, True), Nothing, 8000, Threading.Timeout.Infinite)
+                     Assert.False(program.ReadMonitorCal())
+                 End Using
+                 Assert.InRange(watch.ElapsedMilliseconds, 1000, 4000)
+                 program.port.StationNo = 1
              End Sub)
     End Sub
 
