@@ -226,12 +226,14 @@ Public Class frmScan
 
         If frmMain.colModules.Count > 1 Then
             If frmSelectStation1.ShowDialog = Windows.Forms.DialogResult.Cancel Then
+                frmSelectStation1.Dispose()
                 If frmMain.SerialPort1.IsOpen Then frmMain.SerialPort1.Close()
                 frmMain.ShowTssl("Module isn't connect. Cancel by User.")
                 Return False
             Else
                 ' The key is the same description string built when the module was added.
                 Dim objPortConfigTmp As PortConfig = frmMain.colModules.Item(frmSelectStation1.cmbSelect.Text)
+                frmSelectStation1.Dispose()
                 ' The port was last opened at the final scanned baud rate, so it is reopened at
                 ' the chosen module's own rate.
                 If frmMain.OpenPortToScanComm(frmConnect1.cmbBaudRate.Items.Item(objPortConfigTmp.BaudRate), objPortConfigTmp) Then
