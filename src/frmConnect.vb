@@ -27,7 +27,7 @@ Public Class frmConnect
     ''' Only backspace (8), "." (46) and digits 48-57 get through. Setting KeyChar to Chr(0) drops
     ''' any other key. LostFocus still checks the whole text.
     ''' </summary>
-    Private Sub txtCps_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTMOut.KeyPress
+    Private Sub txtTMOut_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTMOut.KeyPress
         Select Case Asc(e.KeyChar)
             Case 8
             Case 46

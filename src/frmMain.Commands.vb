@@ -366,7 +366,7 @@ Partial Public Class frmMain
     ''' Writes Comm and TMOut back into the passed config as a side effect. Any failure, such as an
     ''' empty COM selection, returns False after showing the error.
     ''' </summary>
-    Public Function OpenPortToScanComm(ByVal intBaudRate As Integer, ByVal portDapaSp As PortConfig) As Boolean
+    Public Function OpenPortToScanComm(ByVal intBaudRate As Integer, ByVal portSetting As PortConfig) As Boolean
         Try
             '/// Additional
             Try
@@ -377,21 +377,21 @@ Partial Public Class frmMain
                 SerialPort1.Close()
             End Try
             '/// Port Configuration
-            portDapaSp.Comm = Byte.Parse(frmConnect1.cmbComm.Text)
-            SerialPort1.PortName = "COM" & portDapaSp.Comm.ToString
-            portDapaSp.TMOut = frmConnect1.txtTMOut.Text
+            portSetting.Comm = Byte.Parse(frmConnect1.cmbComm.Text)
+            SerialPort1.PortName = "COM" & portSetting.Comm.ToString
+            portSetting.TMOut = frmConnect1.txtTMOut.Text
             ' TMOut is in seconds and Interval is in milliseconds. Values above 65.535 s overflow
             ' UInt16 and cause the function to return False.
-            Timer1.Interval = Convert.ToUInt16(Convert.ToInt32(portDapaSp.TMOut * 1000))
+            Timer1.Interval = Convert.ToUInt16(Convert.ToInt32(portSetting.TMOut * 1000))
             SerialPort1.BaudRate = intBaudRate
             ' DataBit is stored as an index into the data-bit list, not as a bit count.
-            SerialPort1.DataBits = frmConnect1.cmbDataBit.Items(portDapaSp.DataBit)
+            SerialPort1.DataBits = frmConnect1.cmbDataBit.Items(portSetting.DataBit)
             ' The stored parity index is cast straight to the Parity enum (None, Odd, Even, Mark,
             ' Space), so the combo items must stay in that order.
-            SerialPort1.Parity = portDapaSp.Parity
+            SerialPort1.Parity = portSetting.Parity
             ' The stored index plus one maps 0 to One, 1 to Two and 2 to OnePointFive in the
             ' StopBits enum.
-            SerialPort1.StopBits = portDapaSp.StopBit + 1
+            SerialPort1.StopBits = portSetting.StopBit + 1
             SerialPort1.Handshake = IO.Ports.Handshake.None 'Bypass Hardware handshake mode
             SerialPort1.RtsEnable = True 'Bypass Hardware handshake mode
 
@@ -480,15 +480,15 @@ Partial Public Class frmMain
             Me.txtAiRter.Text = aiSetting.RterStr
             aiSetting = Nothing
 
-            Dim portDapaSp As PortConfig = data.PortConfig
+            Dim portSetting As PortConfig = data.PortConfig
             '/// Setting: RS-485
-            Me.cmbSetStation.SelectedIndex = portDapaSp.StationNo
-            Me.cmbSetBaudRate.SelectedIndex = portDapaSp.BaudRate
-            Me.cmbSetDataBit.SelectedIndex = portDapaSp.DataBit
-            Me.cmbSetParity.SelectedIndex = portDapaSp.Parity
-            Me.cmbSetStopBit.SelectedIndex = portDapaSp.StopBit
-            Me.cmbProtocol.SelectedIndex = portDapaSp.Protocol
-            portDapaSp = Nothing
+            Me.cmbSetStation.SelectedIndex = portSetting.StationNo
+            Me.cmbSetBaudRate.SelectedIndex = portSetting.BaudRate
+            Me.cmbSetDataBit.SelectedIndex = portSetting.DataBit
+            Me.cmbSetParity.SelectedIndex = portSetting.Parity
+            Me.cmbSetStopBit.SelectedIndex = portSetting.StopBit
+            Me.cmbProtocol.SelectedIndex = portSetting.Protocol
+            portSetting = Nothing
 
             Me.txtDspValue.Text = None
             If UpdateMoni = True Then

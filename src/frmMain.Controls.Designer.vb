@@ -45,8 +45,8 @@ Partial Class frmMain
     Private WithEvents label271 As System.Windows.Forms.Label
     Private WithEvents label270 As System.Windows.Forms.Label
     Private WithEvents Label35 As System.Windows.Forms.Label
-    Friend WithEvents AoGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents tabSetAo As System.Windows.Forms.TabControl
+    Friend WithEvents AiGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents tabSetAi As System.Windows.Forms.TabControl
     Friend WithEvents AiPage As System.Windows.Forms.TabPage
     Friend WithEvents lblAiBias As System.Windows.Forms.Label
     Friend WithEvents lblAiZero As System.Windows.Forms.Label
@@ -77,7 +77,7 @@ Partial Class frmMain
     Friend WithEvents btnSend As System.Windows.Forms.Button
     Friend WithEvents txtSend As System.Windows.Forms.TextBox
     Friend WithEvents txtRead As System.Windows.Forms.TextBox
-    Friend WithEvents ToolStripStatusLabel2 As System.Windows.Forms.StatusStrip
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
     Friend WithEvents ToolStripStatusLabel3 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents ProgressBar As System.Windows.Forms.ToolStripProgressBar
     Friend WithEvents MenuBar As System.Windows.Forms.MenuStrip

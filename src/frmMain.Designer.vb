@@ -54,8 +54,8 @@ Partial Class frmMain
         Me.tpgSetConfig = New System.Windows.Forms.TabPage()
         Me.btnWrite = New System.Windows.Forms.Button()
         Me.btnRead = New System.Windows.Forms.Button()
-        Me.AoGroup = New System.Windows.Forms.GroupBox()
-        Me.tabSetAo = New System.Windows.Forms.TabControl()
+        Me.AiGroup = New System.Windows.Forms.GroupBox()
+        Me.tabSetAi = New System.Windows.Forms.TabControl()
         Me.AiPage = New System.Windows.Forms.TabPage()
         Me.lblAiBias = New System.Windows.Forms.Label()
         Me.lblAiZero = New System.Windows.Forms.Label()
@@ -102,7 +102,7 @@ Partial Class frmMain
         Me.btnSend = New System.Windows.Forms.Button()
         Me.txtSend = New System.Windows.Forms.TextBox()
         Me.txtRead = New System.Windows.Forms.TextBox()
-        Me.ToolStripStatusLabel2 = New System.Windows.Forms.StatusStrip()
+        Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
         Me.ToolStripStatusLabel3 = New System.Windows.Forms.ToolStripStatusLabel()
         Me.ProgressBar = New System.Windows.Forms.ToolStripProgressBar()
         Me.MenuBar = New System.Windows.Forms.MenuStrip()
@@ -133,13 +133,13 @@ Partial Class frmMain
         Me.GroupBox2.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
         Me.tpgSetConfig.SuspendLayout()
-        Me.AoGroup.SuspendLayout()
-        Me.tabSetAo.SuspendLayout()
+        Me.AiGroup.SuspendLayout()
+        Me.tabSetAi.SuspendLayout()
         Me.AiPage.SuspendLayout()
         CType(Me.nudAiPoint, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.gpbSetPort.SuspendLayout()
         Me.tpgDebug.SuspendLayout()
-        Me.ToolStripStatusLabel2.SuspendLayout()
+        Me.StatusStrip1.SuspendLayout()
         Me.MenuBar.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -175,7 +175,7 @@ Partial Class frmMain
         '
         Me.PnlBase.Controls.Add(Me.tspTool)
         Me.PnlBase.Controls.Add(Me.tabMain)
-        Me.PnlBase.Controls.Add(Me.ToolStripStatusLabel2)
+        Me.PnlBase.Controls.Add(Me.StatusStrip1)
         Me.PnlBase.Controls.Add(Me.MenuBar)
         Me.PnlBase.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PnlBase.Location = New System.Drawing.Point(0, 0)
@@ -538,7 +538,7 @@ Partial Class frmMain
         '
         Me.tpgSetConfig.Controls.Add(Me.btnWrite)
         Me.tpgSetConfig.Controls.Add(Me.btnRead)
-        Me.tpgSetConfig.Controls.Add(Me.AoGroup)
+        Me.tpgSetConfig.Controls.Add(Me.AiGroup)
         Me.tpgSetConfig.Controls.Add(Me.gpbSetPort)
         Me.tpgSetConfig.Location = New System.Drawing.Point(4, 22)
         Me.tpgSetConfig.Name = "tpgSetConfig"
@@ -567,25 +567,25 @@ Partial Class frmMain
         Me.btnRead.Text = "Read"
         Me.btnRead.UseVisualStyleBackColor = True
         '
-        'AoGroup
+        'AiGroup
         '
-        Me.AoGroup.BackColor = System.Drawing.SystemColors.Control
-        Me.AoGroup.Controls.Add(Me.tabSetAo)
-        Me.AoGroup.Location = New System.Drawing.Point(5, 17)
-        Me.AoGroup.Name = "AoGroup"
-        Me.AoGroup.Size = New System.Drawing.Size(394, 328)
-        Me.AoGroup.TabIndex = 5
-        Me.AoGroup.TabStop = False
-        Me.AoGroup.Text = "Set AnalogInput "
+        Me.AiGroup.BackColor = System.Drawing.SystemColors.Control
+        Me.AiGroup.Controls.Add(Me.tabSetAi)
+        Me.AiGroup.Location = New System.Drawing.Point(5, 17)
+        Me.AiGroup.Name = "AiGroup"
+        Me.AiGroup.Size = New System.Drawing.Size(394, 328)
+        Me.AiGroup.TabIndex = 5
+        Me.AiGroup.TabStop = False
+        Me.AiGroup.Text = "Set AnalogInput "
         '
-        'tabSetAo
+        'tabSetAi
         '
-        Me.tabSetAo.Controls.Add(Me.AiPage)
-        Me.tabSetAo.Location = New System.Drawing.Point(11, 27)
-        Me.tabSetAo.Name = "tabSetAo"
-        Me.tabSetAo.SelectedIndex = 0
-        Me.tabSetAo.Size = New System.Drawing.Size(373, 295)
-        Me.tabSetAo.TabIndex = 6
+        Me.tabSetAi.Controls.Add(Me.AiPage)
+        Me.tabSetAi.Location = New System.Drawing.Point(11, 27)
+        Me.tabSetAi.Name = "tabSetAi"
+        Me.tabSetAi.SelectedIndex = 0
+        Me.tabSetAi.Size = New System.Drawing.Size(373, 295)
+        Me.tabSetAi.TabIndex = 6
         '
         'AiPage
         '
@@ -1078,15 +1078,15 @@ Partial Class frmMain
         Me.txtRead.Size = New System.Drawing.Size(519, 308)
         Me.txtRead.TabIndex = 0
         '
-        'ToolStripStatusLabel2
+        'StatusStrip1
         '
-        Me.ToolStripStatusLabel2.AutoSize = False
-        Me.ToolStripStatusLabel2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripStatusLabel3, Me.ProgressBar})
-        Me.ToolStripStatusLabel2.Location = New System.Drawing.Point(0, 462)
-        Me.ToolStripStatusLabel2.Name = "ToolStripStatusLabel2"
-        Me.ToolStripStatusLabel2.Size = New System.Drawing.Size(594, 22)
-        Me.ToolStripStatusLabel2.TabIndex = 68
-        Me.ToolStripStatusLabel2.Text = "StatusStrip1"
+        Me.StatusStrip1.AutoSize = False
+        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripStatusLabel3, Me.ProgressBar})
+        Me.StatusStrip1.Location = New System.Drawing.Point(0, 462)
+        Me.StatusStrip1.Name = "StatusStrip1"
+        Me.StatusStrip1.Size = New System.Drawing.Size(594, 22)
+        Me.StatusStrip1.TabIndex = 68
+        Me.StatusStrip1.Text = "StatusStrip1"
         '
         'ToolStripStatusLabel3
         '
@@ -1269,8 +1269,8 @@ Partial Class frmMain
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox1.PerformLayout()
         Me.tpgSetConfig.ResumeLayout(False)
-        Me.AoGroup.ResumeLayout(False)
-        Me.tabSetAo.ResumeLayout(False)
+        Me.AiGroup.ResumeLayout(False)
+        Me.tabSetAi.ResumeLayout(False)
         Me.AiPage.ResumeLayout(False)
         Me.AiPage.PerformLayout()
         CType(Me.nudAiPoint, System.ComponentModel.ISupportInitialize).EndInit()
@@ -1278,8 +1278,8 @@ Partial Class frmMain
         Me.gpbSetPort.PerformLayout()
         Me.tpgDebug.ResumeLayout(False)
         Me.tpgDebug.PerformLayout()
-        Me.ToolStripStatusLabel2.ResumeLayout(False)
-        Me.ToolStripStatusLabel2.PerformLayout()
+        Me.StatusStrip1.ResumeLayout(False)
+        Me.StatusStrip1.PerformLayout()
         Me.MenuBar.ResumeLayout(False)
         Me.MenuBar.PerformLayout()
         Me.ResumeLayout(False)

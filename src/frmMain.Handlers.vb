@@ -583,7 +583,7 @@ Partial Public Class frmMain
     ''' Acts only while monitoring runs (button shows "Stop"). True pauses the timer and sets
     ''' timeOutFlag. False resumes it and clears the status text.
     ''' </summary>
-    Private Sub PluseAutoRead(ByVal State As Boolean)
+    Private Sub PauseAutoRead(ByVal State As Boolean)
         If btnMonRead.Text = "Stop" Then
             If State Then
                 timeOutFlag = True

@@ -65,7 +65,7 @@ Partial Public Class frmMain
     Function ReadPort() As String
         Try
             Dim frmUsb As New frmSelectUSB
-            Dim ColComplieName As New Collection
+            Dim ColModelName As New Collection
             Dim ColSerialCommName As New Collection
             Dim keyUsb As RegistryKey
             Dim key As RegistryKey
@@ -80,7 +80,7 @@ Partial Public Class frmMain
                 If intPlace <> -1 Then
                     ' Only subkeys whose text before the first '-' equals the model name are kept.
                     If USBEntry.Substring(0, intPlace) = DataConfig.Model Then
-                        ColComplieName.Add(USBEntry, vbNullString, vbNullString, vbNullString)
+                        ColModelName.Add(USBEntry, vbNullString, vbNullString, vbNullString)
                     End If
                 End If
             Next
@@ -90,7 +90,7 @@ Partial Public Class frmMain
                     ColSerialCommName.Add(USBEntry, vbNullString, vbNullString, vbNullString)
                 End If
             Next
-            For Each USBEntry In ColComplieName
+            For Each USBEntry In ColModelName
                 keyCom = keyUsb.OpenSubKey(USBEntry)  'RAI20...
                 keyCom = keyCom.OpenSubKey("Device Parameters")
                 Dim value As String = keyCom.GetValue("PortName").ToString()   'Given COMx

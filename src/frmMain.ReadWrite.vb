@@ -11,11 +11,11 @@ Partial Public Class frmMain
             Try
                 'Set StationNo. of Module                         "Station No."
                 'Hex
-                Dim bytStationNo As Integer = Convert.ToInt32(frmConnect1.cmbStation.Text, 16)
+                Dim intStationNo As Integer = Convert.ToInt32(frmConnect1.cmbStation.Text, 16)
                 ' The hex text "FE" gives 254. The value 255, or text that fails to parse, leaves
                 ' StationNo unchanged.
-                If bytStationNo >= 0 And bytStationNo <= 254 Then
-                    port.StationNo = CType(bytStationNo, Byte)
+                If intStationNo >= 0 And intStationNo <= 254 Then
+                    port.StationNo = CType(intStationNo, Byte)
                 End If
             Catch ex As Exception
             End Try
@@ -125,21 +125,21 @@ Partial Public Class frmMain
             '-----------Section Major and Minor-----------
             If strSplitMajor.Length <> 0 Then 'array section leng must > 0
                 For Each strRowData As String In strSplitMajor
-                    Dim strStart As Integer = 0
-                    Dim strEnd As Integer = 0
-                    Dim strleng As Integer = 0
+                    Dim intStart As Integer = 0
+                    Dim intEnd As Integer = 0
+                    Dim intLeng As Integer = 0
                     'Search Data byte
-                    strStart = strRowData.IndexOf("["c)
+                    intStart = strRowData.IndexOf("["c)
                     ' Returning inside the Try still runs the Finally, so the reader is
                     ' closed.
-                    If strStart = -1 Then Return Nothing 'ไม่พบเครื่องหมาย "[" 
-                    strStart += 1
-                    strEnd = strRowData.IndexOf("]"c)
-                    If strEnd = -1 Then Return Nothing 'ไม่พบเครื่องหมาย "]"
-                    strleng = strEnd - strStart
+                    If intStart = -1 Then Return Nothing 'ไม่พบเครื่องหมาย "[" 
+                    intStart += 1
+                    intEnd = strRowData.IndexOf("]"c)
+                    If intEnd = -1 Then Return Nothing 'ไม่พบเครื่องหมาย "]"
+                    intLeng = intEnd - intStart
                     'Majir data
                     Dim strMajor As String = ""
-                    strMajor = strRowData.Substring(strStart, strleng)
+                    strMajor = strRowData.Substring(intStart, intLeng)
                     clsMajor = New clsMajorData
                     clsMajor.name = strMajor
                     ' Collection.Add raises on a duplicate key, so a file that names the same
@@ -150,40 +150,40 @@ Partial Public Class frmMain
                     '--Search Minor name--
                     If strMinorSplit.Length = 0 Then Exit For
                     For Each strRowMinor As String In strMinorSplit
-                        Dim strMinorStart As Integer = 0
-                        Dim strMinorEnd As Integer = 0
-                        Dim strMinorleng As Integer = 0
+                        Dim intMinorStart As Integer = 0
+                        Dim intMinorEnd As Integer = 0
+                        Dim intMinorLeng As Integer = 0
                         'Search Minor byte
-                        strMinorStart = strRowMinor.IndexOf("["c)
+                        intMinorStart = strRowMinor.IndexOf("["c)
                         ' This Exit For stops only the current section; blocks after one
                         ' without brackets are not stored.
-                        If strMinorStart = -1 Then Exit For
-                        strMinorStart += 1
-                        strMinorEnd = strRowMinor.IndexOf("]"c)
-                        If strMinorEnd = -1 Then Exit For
-                        strMinorleng = strMinorEnd - strMinorStart
+                        If intMinorStart = -1 Then Exit For
+                        intMinorStart += 1
+                        intMinorEnd = strRowMinor.IndexOf("]"c)
+                        If intMinorEnd = -1 Then Exit For
+                        intMinorLeng = intMinorEnd - intMinorStart
                         'Minor data
                         Dim strMinorName As String = ""
-                        strMinorName = strRowMinor.Substring(strMinorStart, strMinorleng)
+                        strMinorName = strRowMinor.Substring(intMinorStart, intMinorLeng)
 
                         If strMinorSplit.Length = 1 Then
                             ' A lone block looks like "[PortCFG]" CRLF "TypCon=1" CRLF ..., so
                             ' +3 skips the "]" and its CRLF. The CRLF appended here ends the
                             ' last key, which RdMinor needs in order to find that key.
-                            clsMajor.Minor.Add(strRowMinor.Substring(strMinorEnd + 3) & vbCrLf, strMinorName)
+                            clsMajor.Minor.Add(strRowMinor.Substring(intMinorEnd + 3) & vbCrLf, strMinorName)
                         Else
                             If Array.IndexOf(strMinorSplit, strRowMinor) = 0 Then
                                 ' The first block of a multi-block entry can be a bare header
                                 ' such as "[SystemConfig]" with nothing after "]". It gets
-                                ' just a CRLF, because Substring(strMinorEnd + 3) would throw
+                                ' just a CRLF, because Substring(intMinorEnd + 3) would throw
                                 ' there.
-                                If strRowMinor.Length - (strMinorEnd + 1) = 0 Then
+                                If strRowMinor.Length - (intMinorEnd + 1) = 0 Then
                                     clsMajor.Minor.Add(vbCrLf, strMinorName)
 
                                 Else
-                                    clsMajor.Minor.Add(strRowMinor.Substring(strMinorEnd + 1) & vbCrLf, strMinorName)
+                                    clsMajor.Minor.Add(strRowMinor.Substring(intMinorEnd + 1) & vbCrLf, strMinorName)
                                 End If
-                            Else : clsMajor.Minor.Add(strRowMinor.Substring(strMinorEnd + 3) & vbCrLf, strMinorName)
+                            Else : clsMajor.Minor.Add(strRowMinor.Substring(intMinorEnd + 3) & vbCrLf, strMinorName)
                             End If
                         End If
 
@@ -553,7 +553,7 @@ Partial Public Class frmMain
     Private Function RdMinor(ByVal strMinor As String, ByVal strProperty As String) As String
         Dim intStart As Integer = 0
         Dim intEnd As Integer = 0
-        Dim strleng As Integer = 0
+        Dim intLeng As Integer = 0
         Dim strData As String = ""
         'Search strName byte
         strProperty += "="
@@ -565,8 +565,8 @@ Partial Public Class frmMain
             intStart += strProperty.Length
             intEnd = strMinor.IndexOf(vbCrLf, intStart)
             If intEnd <> -1 Then
-                strleng = intEnd - intStart
-                strData = strMinor.Substring(intStart, strleng)
+                intLeng = intEnd - intStart
+                strData = strMinor.Substring(intStart, intLeng)
             End If
         End If
         Return strData
@@ -576,8 +576,8 @@ Partial Public Class frmMain
 
     'Send Commnd
     Public Function CropSendCommand(ByVal strMode As String, ByVal strInput As String, ByVal intCrop As Integer) As String
-        Dim strAddress As Integer
-        Dim strAllWord As Integer
+        Dim intAddress As Integer
+        Dim intAllWord As Integer
         Dim intReadTime As Integer
         Dim intRemain As Integer
 
@@ -590,27 +590,27 @@ Partial Public Class frmMain
         If strMode = "W" Then strWriteData = strInput.Substring(8)     'Data write after First 4 byte start address and
         ' strInput holds four hex digits of start address and four of count. In "W" mode these are
         ' followed by two hex digits per unit of data.
-        strAddress = Convert.ToInt32(strInput.Substring(0, 4), 16)  'Start Adress
-        strAllWord = Convert.ToInt32(strInput.Substring(4, 4), 16)  'Word number
+        intAddress = Convert.ToInt32(strInput.Substring(0, 4), 16)  'Start Adress
+        intAllWord = Convert.ToInt32(strInput.Substring(4, 4), 16)  'Word number
 
         ' The count is cut into pieces of intCrop units; a crop larger than the count becomes the
         ' count, so 56 with 255 sends one piece. Example: count 56 with intCrop 20 sends 20, 20
         ' and 16 units at address +0, +&H14 and +&H28.
-        If intCrop > strAllWord Then intCrop = strAllWord
+        If intCrop > intAllWord Then intCrop = intAllWord
         ' An intCrop of zero, or a count of zero (which clamps intCrop to zero), makes this Mod
         ' throw DivideByZeroException, so callers must catch it.
-        intRemain = (strAllWord Mod intCrop)
+        intRemain = (intAllWord Mod intCrop)
         ' The / operator is floating division, so Fix gives the whole pieces: 56 / 20 = 2.8
         ' becomes 2, plus one for the remainder.
-        intReadTime = CType(Fix(strAllWord / intCrop), Integer)
+        intReadTime = CType(Fix(intAllWord / intCrop), Integer)
         If intRemain <> 0 Then intReadTime += 1
 
         If strMode = "R" Then
             For countRead As Integer = 1 To intReadTime
                 If countRead = intReadTime And intRemain <> 0 Then
-                    strText = SendCommand(strMode, Hex(strAddress + intCrop * (countRead - 1)).ToString.PadLeft(4, "0"c) & Hex(intRemain).ToString.PadLeft(4, "0"c), -1, -1)
+                    strText = SendCommand(strMode, Hex(intAddress + intCrop * (countRead - 1)).ToString.PadLeft(4, "0"c) & Hex(intRemain).ToString.PadLeft(4, "0"c), -1, -1)
                 Else
-                    strText = SendCommand(strMode, Hex(strAddress + intCrop * (countRead - 1)).ToString.PadLeft(4, "0"c) & Hex(intCrop).ToString.PadLeft(4, "0"c), -1, -1)
+                    strText = SendCommand(strMode, Hex(intAddress + intCrop * (countRead - 1)).ToString.PadLeft(4, "0"c) & Hex(intCrop).ToString.PadLeft(4, "0"c), -1, -1)
                 End If
 
                 ' A read stops at the first empty reply and drops the pieces already received.
@@ -623,10 +623,10 @@ Partial Public Class frmMain
         ElseIf strMode = "W" Then
             For countWrite As Integer = 1 To intReadTime
                 If countWrite = intReadTime And intRemain <> 0 Then
-                    strSendCommand = Hex(strAddress + intCrop * (countWrite - 1)).ToString.PadLeft(4, "0"c) & Hex(intRemain).ToString.PadLeft(4, "0"c) & strWriteData.Substring((countWrite - 1) * intCrop * 2, intRemain * 2)
+                    strSendCommand = Hex(intAddress + intCrop * (countWrite - 1)).ToString.PadLeft(4, "0"c) & Hex(intRemain).ToString.PadLeft(4, "0"c) & strWriteData.Substring((countWrite - 1) * intCrop * 2, intRemain * 2)
                     strText = SendCommand(strMode, strSendCommand, -1, -1)
                 Else
-                    strSendCommand = Hex(strAddress + intCrop * (countWrite - 1)).ToString.PadLeft(4, "0"c) & Hex(intCrop).ToString.PadLeft(4, "0"c) & strWriteData.Substring((countWrite - 1) * intCrop * 2, intCrop * 2)
+                    strSendCommand = Hex(intAddress + intCrop * (countWrite - 1)).ToString.PadLeft(4, "0"c) & Hex(intCrop).ToString.PadLeft(4, "0"c) & strWriteData.Substring((countWrite - 1) * intCrop * 2, intCrop * 2)
                     strText = SendCommand(strMode, strSendCommand, -1, -1)
                 End If
 

@@ -192,8 +192,8 @@ Public Class frmScanOption
 
     Private Sub cmbStop_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbStop.LostFocus
         Try
-            Dim StartStation As Integer = Convert.ToInt32(cmbStop.Text, 16)
-            If StartStation > 254 Or StartStation < 0 Then
+            Dim StopStation As Integer = Convert.ToInt32(cmbStop.Text, 16)
+            If StopStation > 254 Or StopStation < 0 Then
                 MessageBox.Show("StationStop out of range. Please insert StationStop and then Try again.", "Warning! - " & frmMain.ProgramName, MessageBoxButtons.OK)
                 cmbStop.Text = CStr(IIf(DataScanOpt.StopStationNo = 255, "", DataScanOpt.StopStationNoHex))
             Else
