@@ -278,18 +278,15 @@ Public Class AnalogInput
 
     Public Function AddressWrSpan() As String
         ' Span, zero and bias sit at offsets 44, 48 and 52 of the block, the same as in IsSameAi.
-        Dim tempValue As UInt16 = CUShort(m_StartAddress + 44)
-        Return UInt16ToHex(tempValue, 4)
+        Return UInt16ToHex(CUShort(m_StartAddress + 44), 4)
     End Function
 
     Public Function AddressWrZero() As String
-        Dim tempValue As UInt16 = CUShort(m_StartAddress + 48)
-        Return UInt16ToHex(tempValue, 4)
+        Return UInt16ToHex(CUShort(m_StartAddress + 48), 4)
     End Function
 
     Public Function AddressWrBias() As String
-        Dim tempValue As UInt16 = CUShort(m_StartAddress + 52)
-        Return UInt16ToHex(tempValue, 4)
+        Return UInt16ToHex(CUShort(m_StartAddress + 52), 4)
     End Function
 
     Public Overrides Sub SetDefault()
@@ -300,17 +297,17 @@ Public Class AnalogInput
         Else
             m_Rterminator = 0
         End If
-        m_Unit = SelectAiCmb(CByte(m_Type)).unit
+        m_Unit = SelectAiCmb(m_Type).unit
         ' NotUse is always shown with 0 decimals, while the calibration controls still take the
         ' table's decimals.
-        Me.Point = IIf(m_Type = enmAiType.NotUse, 0, SelectAiCmb(CByte(m_Type)).point)
-        Me.BasePoint = SelectAiCmb(CByte(m_Type)).point
+        Me.Point = IIf(m_Type = enmAiType.NotUse, 0, SelectAiCmb(m_Type).point)
+        Me.BasePoint = SelectAiCmb(m_Type).point
         ' Writes the fields directly rather than through MaxIn/MinIn, whose setters would refresh
         ' the controls before the new range is applied.
-        Me.m_MaxIn = SelectAiCmb(CByte(m_Type)).max
-        Me.m_MinIn = SelectAiCmb(CByte(m_Type)).min
-        Me.MaxScal = SelectAiCmb(CByte(m_Type)).max
-        Me.MinScal = SelectAiCmb(CByte(m_Type)).min
+        Me.m_MaxIn = SelectAiCmb(m_Type).max
+        Me.m_MinIn = SelectAiCmb(m_Type).min
+        Me.MaxScal = SelectAiCmb(m_Type).max
+        Me.MinScal = SelectAiCmb(m_Type).min
         ' BasePoint is set first, so the controls already have the right decimals when their
         ' limits change.
         UpdateRangeNudZeSpBi()
@@ -319,8 +316,8 @@ Public Class AnalogInput
 
     Public Function WrBeforeCal(ByVal StartAddress As UInt16) As Boolean
         Try
-            Dim strCommand As String : strCommand = ""
-            Dim strData As String : strData = ""
+            Dim strCommand As String
+            Dim strData As String
             ' Block layout from offset 22: point (1 byte), type (1), then 8 singles of 4 bytes
             ' each, giving 34 = hex 22 bytes. This order must match the read offsets in IsSameAi.
             strCommand = BytToHex(Me.Point)
@@ -336,7 +333,7 @@ Public Class AnalogInput
 
             ' Writes at StartAddress + 22, the offset where point sits in the block IsSameAi
             ' reads.
-            strData = frmMain.CropSendCommand("W", UInt16ToHex(CType((StartAddress + 22), UInt16), 4) & "0022" & strCommand, 255)
+            strData = frmMain.CropSendCommand("W", UInt16ToHex(CUShort(StartAddress + 22), 4) & "0022" & strCommand, 255)
             If strData = "Fail" Then Return False
         Catch ex As Exception
             Return False
@@ -345,7 +342,7 @@ Public Class AnalogInput
     End Function
 
     Public Function IsSameAi(ByVal chkOnlySpZeBi As Boolean) As Boolean
-        Dim AiStr As String : AiStr = ""
+        Dim AiStr As String
         ' Reads hex 38 = 56 bytes, which ends just after bias (52 to 55). An empty reply counts as
         ' not matching.
         AiStr = frmMain.SendCommand("R", StartAddressStr & "0038", -1, -1)

@@ -140,7 +140,7 @@ Public Class clsAiData
         With SelectAiCmb(22)
             .name = "0 - 40mA"
         End With
-        ' Each entry's type equals its index, so SelectAiCmb(CByte(m_Type)) always finds the entry
+        ' Each entry's type equals its index, so SelectAiCmb(m_Type) always finds the entry
         ' for the current type.
         For i = 0 To 22
             SelectAiCmb(i).type = CType(i, enmAiType)
@@ -244,17 +244,17 @@ Public Class clsAiData
     ''' </summary>
     Public ReadOnly Property BaseMinIn() As Single
         Get
-            Return (SelectAiCmb(CByte(Me.m_Type)).min)
+            Return SelectAiCmb(Me.m_Type).min
         End Get
     End Property
     Public ReadOnly Property BaseMaxIn() As Single
         Get
-            Return (SelectAiCmb(CByte(Me.m_Type)).max)
+            Return SelectAiCmb(Me.m_Type).max
         End Get
     End Property
     Public Property Zero() As Single
         Get
-            Return (Me.m_Zero)
+            Return Me.m_Zero
         End Get
         Set(ByVal value As Single)
             Me.m_Zero = value
@@ -262,7 +262,7 @@ Public Class clsAiData
     End Property
     Public Property Span() As Single
         Get
-            Return (Me.m_Span)
+            Return Me.m_Span
         End Get
         Set(ByVal value As Single)
             Me.m_Span = value
@@ -270,7 +270,7 @@ Public Class clsAiData
     End Property
     Public Property Bias() As Single
         Get
-            Return (Me.m_Bias)
+            Return Me.m_Bias
         End Get
         Set(ByVal value As Single)
             Me.m_Bias = value
@@ -281,17 +281,17 @@ Public Class clsAiData
     ''' prints as "1200".
     ''' </summary>
     Public Function SpanStr() As String
-        Return (FormatNumber(Me.m_Span, CInt(Me.BasePoint), TriState.UseDefault, TriState.UseDefault, TriState.False))
+        Return FormatNumber(Me.m_Span, Me.BasePoint, TriState.UseDefault, TriState.UseDefault, TriState.False)
     End Function
     Public Function BiasStr() As String
-        Return (FormatNumber(Me.m_Bias, CInt(Me.BasePoint), TriState.UseDefault, TriState.UseDefault, TriState.False))
+        Return FormatNumber(Me.m_Bias, Me.BasePoint, TriState.UseDefault, TriState.UseDefault, TriState.False)
     End Function
     Public Function ZeroStr() As String
-        Return (FormatNumber(Me.m_Zero, CInt(Me.BasePoint), TriState.UseDefault, TriState.UseDefault, TriState.False))
+        Return FormatNumber(Me.m_Zero, Me.BasePoint, TriState.UseDefault, TriState.UseDefault, TriState.False)
     End Function
     Public Property Name() As String
         Get
-            Return (Me.m_Name)
+            Return Me.m_Name
         End Get
         Set(ByVal Value As String)
             ' Longer names are cut to 12 characters. Nothing is not accepted, because Value.Length
@@ -305,7 +305,7 @@ Public Class clsAiData
     End Property
     Public Property Unit() As String
         Get
-            Return (Me.m_Unit)
+            Return Me.m_Unit
         End Get
         Set(ByVal Value As String)
             ' Units are cut to 10 characters.
@@ -318,29 +318,29 @@ Public Class clsAiData
     End Property
     Public Overridable Property Point() As Byte
         Get
-            Return (Me.m_Point)
+            Return Me.m_Point
         End Get
         Set(ByVal Value As Byte)
             ' Only 0 to 4 decimals are kept. Other values show a message and leave Point
             ' unchanged.
             If (Value >= 0 AndAlso _
-                Value <= CInt(4)) Then
+                Value <= 4) Then
                 Me.m_Point = Value
             Else
-                MessageBox.Show("Error! Property Point : Value Out Of Range = " & CStr(Value.ToString), "Error!  Obj Ai - " & frmMain.ProgramName, MessageBoxButtons.OK)
+                MessageBox.Show("Error! Property Point : Value Out Of Range = " & Value.ToString, "Error!  Obj Ai - " & frmMain.ProgramName, MessageBoxButtons.OK)
             End If
         End Set
     End Property
     Protected Overridable Property BasePoint() As Byte
         Get
-            Return (Me.m_BasePoint)
+            Return Me.m_BasePoint
         End Get
         Set(ByVal Value As Byte)
             If (Value >= 0 AndAlso _
-                Value <= CInt(4)) Then
+                Value <= 4) Then
                 Me.m_BasePoint = Value
             Else
-                MessageBox.Show("Error! Property m_BasePoint : Value Out Of Range = " & CStr(Value.ToString), strErrTitle, MessageBoxButtons.OK)
+                MessageBox.Show("Error! Property m_BasePoint : Value Out Of Range = " & Value.ToString, strErrTitle, MessageBoxButtons.OK)
             End If
         End Set
     End Property
@@ -356,26 +356,26 @@ Public Class clsAiData
             If (Mode = enmTypeMode.Display) Then
                 Select Case (Me.m_Type)
                     Case enmAiType.NotUse
-                        Return (CByte(Me.m_Type))
+                        Return CByte(Me.m_Type)
                     Case enmAiType.TC_Type_R To enmAiType.TC_Type_B
-                        Return (CByte(CType((CByte(Me.m_Type) + 1), Byte)))
+                        Return CByte(Me.m_Type + 1)
                     Case enmAiType.Copper10 To enmAiType.Platinum1000
-                        Return (CByte(CType((CByte(Me.m_Type) + 2), Byte)))
+                        Return CByte(Me.m_Type + 2)
                     Case enmAiType.Ohm0To600 To enmAiType.Ohm0To4000
-                        Return (CByte(CType((CByte(Me.m_Type) + 3), Byte)))
+                        Return CByte(Me.m_Type + 3)
                     Case enmAiType.MilliVolt0To80 To enmAiType.Volt0To30
-                        Return (CByte(CType((CByte(Me.m_Type) + 4), Byte)))
+                        Return CByte(Me.m_Type + 4)
                     Case enmAiType.MilliAmp4To20 To enmAiType.MilliAmp0To40
-                        Return (CByte(CType((CByte(Me.m_Type) + 5), Byte)))
+                        Return CByte(Me.m_Type + 5)
                     Case Else
                         MessageBox.Show("Error! Property Ai.Type : Get value (ModuleDisplay) Out Of Range.", _
                                         strErrTitle, MessageBoxButtons.OK)
                 End Select
             ElseIf (Mode = enmTypeMode.Direct) Then
                 ' Direct is the enum value itself, which is also the SelectAiCmb index.
-                If ((CByte(Me.m_Type) >= CInt(0)) And _
-                    (CByte(Me.m_Type) <= CInt(22))) Then
-                    Return (CByte(Me.m_Type))
+                If ((CByte(Me.m_Type) >= 0) And _
+                    (CByte(Me.m_Type) <= 22)) Then
+                    Return CByte(Me.m_Type)
                 Else
                     MessageBox.Show("Error! Property Ai.Type : Get value (DirectMode) Out Of Range.", strErrTitle, MessageBoxButtons.OK)
                 End If
@@ -386,15 +386,15 @@ Public Class clsAiData
                 Select Case (Me.m_Type)
                     Case enmAiType.NotUse, enmAiType.TC_Type_R _
                           To enmAiType.TC_Type_B
-                        Return (CByte(Me.m_Type))
+                        Return CByte(Me.m_Type)
                     Case enmAiType.Copper10 To enmAiType.Platinum1000
-                        Return (CByte(CType((CByte(Me.m_Type) + 12), Byte)))
+                        Return CByte(Me.m_Type + 12)
                     Case enmAiType.Ohm0To600 To enmAiType.Ohm0To4000
-                        Return (CByte(CType((CByte(Me.m_Type) + 19), Byte)))
+                        Return CByte(Me.m_Type + 19)
                     Case enmAiType.MilliVolt0To80 To enmAiType.Volt0To30
-                        Return (CByte(CType((CByte(Me.m_Type) + 26), Byte)))
+                        Return CByte(Me.m_Type + 26)
                     Case enmAiType.MilliAmp4To20 To enmAiType.MilliAmp0To40
-                        Return (CByte(CType((CByte(Me.m_Type) + 40), Byte)))
+                        Return CByte(Me.m_Type + 40)
                     Case Else
                         MessageBox.Show("Error! Property Ai.Type : Get value (ModuleMode) Out Of Range.", _
                                         strErrTitle, MessageBoxButtons.OK)
@@ -410,26 +410,26 @@ Public Class clsAiData
                     Case 0, 1
                         Me.m_Type = CType(Value, enmAiType)
                     Case 2 To 9
-                        Me.m_Type = CType(CType((Value - 1), Byte), enmAiType)
+                        Me.m_Type = CType(Value - 1, enmAiType)
                     Case 10 To 13
-                        Me.m_Type = CType(CType((Value - 2), Byte), enmAiType)
+                        Me.m_Type = CType(Value - 2, enmAiType)
                     Case 14 To 17
-                        Me.m_Type = CType(CType((Value - 3), Byte), enmAiType)
+                        Me.m_Type = CType(Value - 3, enmAiType)
                     Case 18 To 24
-                        Me.m_Type = CType(CType((Value - 4), Byte), enmAiType)
+                        Me.m_Type = CType(Value - 4, enmAiType)
                     Case 25 To 27
-                        Me.m_Type = CType(CType((Value - 5), Byte), enmAiType)
+                        Me.m_Type = CType(Value - 5, enmAiType)
                     ' Values outside the listed bands leave m_Type unchanged.
                     Case Else
                         MessageBox.Show("Error! Property Ai.Type : Set value (DisplayMode) Out Of Range = " & _
-                                        CStr(Value.ToString), strErrTitle, MessageBoxButtons.OK)
+                                        Value.ToString, strErrTitle, MessageBoxButtons.OK)
                 End Select
             ElseIf (Mode = enmTypeMode.Direct) Then
-                If ((Value >= CInt(0)) And _
-                    (Value <= CInt(22))) Then
+                If ((Value >= 0) And _
+                    (Value <= 22)) Then
                     Me.m_Type = CType(Value, enmAiType)
                 Else
-                    MessageBox.Show("Error! Property Ai.Type : Set value (DirectMode) Out Of Range = " & CStr(Value.ToString), strErrTitle, MessageBoxButtons.OK)
+                    MessageBox.Show("Error! Property Ai.Type : Set value (DirectMode) Out Of Range = " & Value.ToString, strErrTitle, MessageBoxButtons.OK)
                 End If
             ElseIf (Mode = enmTypeMode.Module_) Then
                 ' This is the inverse of the Module_ getter. Numbers in the gaps between bands,
@@ -438,16 +438,16 @@ Public Class clsAiData
                     Case 0 To 7
                         Me.m_Type = CType(Value, enmAiType)
                     Case 20 To 22
-                        Me.m_Type = CType(CType((Value - 12), Byte), enmAiType)
+                        Me.m_Type = CType(Value - 12, enmAiType)
                     Case 30 To 32
-                        Me.m_Type = CType(CType((Value - 19), Byte), enmAiType)
+                        Me.m_Type = CType(Value - 19, enmAiType)
                     Case 40 To 45
-                        Me.m_Type = CType(CType((Value - 26), Byte), enmAiType)
+                        Me.m_Type = CType(Value - 26, enmAiType)
                     Case 60 To 62
-                        Me.m_Type = CType(CType((Value - 40), Byte), enmAiType)
+                        Me.m_Type = CType(Value - 40, enmAiType)
                     Case Else
                         MessageBox.Show("Error! Property Ai.Type : Set value (ModuleMode) Out Of Range = " & _
-                                        CStr(Value.ToString), strErrTitle, MessageBoxButtons.OK)
+                                        Value.ToString, strErrTitle, MessageBoxButtons.OK)
                 End Select
             Else
                 MessageBox.Show("Error! Property Ai.Type : Set Mode Parameter Incorrect.", strErrTitle, MessageBoxButtons.OK)
@@ -456,7 +456,7 @@ Public Class clsAiData
     End Property
     Public Overridable Property MaxIn() As Single
         Get
-            Return (Me.m_MaxIn)
+            Return Me.m_MaxIn
         End Get
         Set(ByVal Value As Single)
             Me.m_MaxIn = Value
@@ -464,7 +464,7 @@ Public Class clsAiData
     End Property
     Public Overridable Property MinIn() As Single
         Get
-            Return (Me.m_MinIn)
+            Return Me.m_MinIn
         End Get
         Set(ByVal Value As Single)
             Me.m_MinIn = Value
@@ -472,7 +472,7 @@ Public Class clsAiData
     End Property
     Public Overridable Property MaxScal() As Single
         Get
-            Return (Me.m_MaxScal)
+            Return Me.m_MaxScal
         End Get
         Set(ByVal value As Single)
             Me.m_MaxScal = value
@@ -480,7 +480,7 @@ Public Class clsAiData
     End Property
     Public Overridable Property MinScal() As Single
         Get
-            Return (Me.m_MinScal)
+            Return Me.m_MinScal
         End Get
         Set(ByVal value As Single)
             Me.m_MinScal = value
@@ -488,7 +488,7 @@ Public Class clsAiData
     End Property
     Public Property Rterminator() As Single
         Get
-            Return (Me.m_Rterminator)
+            Return Me.m_Rterminator
         End Get
         Set(ByVal Value As Single)
             Me.m_Rterminator = Value
@@ -496,7 +496,7 @@ Public Class clsAiData
     End Property
     Public Property Value() As Single
         Get
-            Return (Me.m_Value)
+            Return Me.m_Value
         End Get
         Set(ByVal Value As Single)
             Me.m_Value = Value
@@ -506,25 +506,25 @@ Public Class clsAiData
     ''' The measured value and the scaled range use Point, while the input range uses BasePoint.
     ''' </summary>
     Public Function ValueStr() As String
-        Return (FormatNumber(Me.m_Value, CInt(Me.m_Point), TriState.UseDefault, TriState.UseDefault, TriState.False))
+        Return FormatNumber(Me.m_Value, Me.m_Point, TriState.UseDefault, TriState.UseDefault, TriState.False)
     End Function
     Public Function MaxInStr() As String
-        Return (FormatNumber(Me.m_MaxIn, CInt(Me.m_BasePoint), TriState.UseDefault, TriState.UseDefault, TriState.False))
+        Return FormatNumber(Me.m_MaxIn, Me.m_BasePoint, TriState.UseDefault, TriState.UseDefault, TriState.False)
     End Function
     Public Function MinInStr() As String
-        Return (FormatNumber(Me.m_MinIn, CInt(Me.m_BasePoint), TriState.UseDefault, TriState.UseDefault, TriState.False))
+        Return FormatNumber(Me.m_MinIn, Me.m_BasePoint, TriState.UseDefault, TriState.UseDefault, TriState.False)
     End Function
     Public Function MaxScalStr() As String
-        Return (FormatNumber(Me.m_MaxScal, CInt(Me.m_Point), TriState.UseDefault, TriState.UseDefault, TriState.False))
+        Return FormatNumber(Me.m_MaxScal, Me.m_Point, TriState.UseDefault, TriState.UseDefault, TriState.False)
     End Function
     Public Function MinScalStr() As String
-        Return (FormatNumber(Me.m_MinScal, CInt(Me.m_Point), TriState.UseDefault, TriState.UseDefault, TriState.False))
+        Return FormatNumber(Me.m_MinScal, Me.m_Point, TriState.UseDefault, TriState.UseDefault, TriState.False)
     End Function
     ''' <summary>
     ''' The terminator resistance always shows 2 decimals.
     ''' </summary>
     Public Function RterStr() As String
-        Return (FormatNumber(Me.m_Rterminator, CInt(2), TriState.UseDefault, TriState.UseDefault, TriState.False))
+        Return FormatNumber(Me.m_Rterminator, 2, TriState.UseDefault, TriState.UseDefault, TriState.False)
     End Function
     ''' <summary>
     ''' Input full scale after calibration. For example, MaxIn 20, Span 0.1 and Bias -0.05 give
@@ -532,7 +532,7 @@ Public Class clsAiData
     ''' </summary>
     Protected ReadOnly Property MaxInReal() As Single
         Get
-            Return (Me.m_Span + Me.m_Bias + Me.m_MaxIn)
+            Return Me.m_Span + Me.m_Bias + Me.m_MaxIn
         End Get
     End Property
     ''' <summary>
@@ -540,32 +540,32 @@ Public Class clsAiData
     ''' </summary>
     Protected ReadOnly Property MinInReal() As Single
         Get
-            Return (Me.m_Zero + Me.m_Bias + Me.m_MinIn)
+            Return Me.m_Zero + Me.m_Bias + Me.m_MinIn
         End Get
     End Property
     ''' <summary>
     ''' Builds the label from the enum name, e.g. "TC_Type_K" becomes "TC Type K".
     ''' </summary>
     Public Function TypeStr() As String
-        Return (CType(Me.Type(enmTypeMode.Direct), enmAiType).ToString.Replace("_"c, " "c).Replace("q"c, "-"c).TrimStart)
+        Return CType(Me.Type(enmTypeMode.Direct), enmAiType).ToString.Replace("_"c, " "c).Replace("q"c, "-"c).TrimStart
     End Function
     ''' <summary>
     ''' Loads the table defaults for the current type, so m_Type must be set first. Point is always
     ''' reset to 1, whatever the type.
     ''' </summary>
     Public Overridable Sub SetDefault()
-        Me.m_Unit = SelectAiCmb(CByte(Me.m_Type)).unit
+        Me.m_Unit = SelectAiCmb(Me.m_Type).unit
         Me.Point = 1
-        Me.BasePoint = SelectAiCmb(CByte(Me.m_Type)).point
-        Me.m_MaxIn = SelectAiCmb(CByte(Me.m_Type)).max
-        Me.m_MinIn = SelectAiCmb(CByte(Me.m_Type)).min
+        Me.BasePoint = SelectAiCmb(Me.m_Type).point
+        Me.m_MaxIn = SelectAiCmb(Me.m_Type).max
+        Me.m_MinIn = SelectAiCmb(Me.m_Type).min
         ' The scaled range starts equal to the input range, which gives a one-to-one scaling.
-        Me.MaxScal = SelectAiCmb(CByte(Me.m_Type)).max
-        Me.MinScal = SelectAiCmb(CByte(Me.m_Type)).min
+        Me.MaxScal = SelectAiCmb(Me.m_Type).max
+        Me.MinScal = SelectAiCmb(Me.m_Type).min
         ' Only the mA types (20 to 22) get a 250 Ohm terminator. For example, 4 - 20mA across 250
         ' Ohm gives 1 to 5 V.
-        If (CByte(Me.m_Type) >= CInt(20) And _
-            CByte(Me.m_Type) <= CInt(22)) Then
+        If (CByte(Me.m_Type) >= 20 And _
+            CByte(Me.m_Type) <= 22) Then
             Me.m_Rterminator = 250.0F
         Else
             Me.m_Rterminator = 0.0F

@@ -18,12 +18,12 @@ Public Class clsDataScanOption
     ''' </summary>
     Public ReadOnly Property MinStation() As Byte
         Get
-            Return (Me.m_MinStation)
+            Return Me.m_MinStation
         End Get
     End Property
     Public ReadOnly Property MaxStation() As Byte
         Get
-            Return (Me.m_MaxStation)
+            Return Me.m_MaxStation
         End Get
     End Property
     Private m_IsAsc As Boolean
@@ -31,7 +31,7 @@ Public Class clsDataScanOption
     Private m_MaxStation As Byte = 0
     Public Property IsAsc() As Boolean
         Get
-            Return (Me.m_IsAsc)
+            Return Me.m_IsAsc
         End Get
         Set(ByVal Value As Boolean)
             Me.m_IsAsc = Value
@@ -40,17 +40,17 @@ Public Class clsDataScanOption
     Public ReadOnly Property StartStationNoHex() As String
         Get
             ' Two hex digits with a leading zero, e.g. 5 gives "05" and 48 gives "30".
-            Return (CStr(Hex(Me.m_StartStation).PadLeft(2, "0"c)))
+            Return Hex(Me.m_StartStation).PadLeft(2, "0"c)
         End Get
     End Property
     Public ReadOnly Property StopStationNoHex() As String
         Get
-            Return (CStr(Hex(Me.m_StopStation).PadLeft(2, "0"c)))
+            Return Hex(Me.m_StopStation).PadLeft(2, "0"c)
         End Get
     End Property
     Public Property Baudrates() As Collection
         Get
-            Return (Me.m_colBaudrate)
+            Return Me.m_colBaudrate
         End Get
         Set(ByVal Value As Collection)
             Me.m_colBaudrate = Value
@@ -58,13 +58,13 @@ Public Class clsDataScanOption
     End Property
     Public Property StartStationNo() As Byte
         Get
-            Return (Me.m_StartStation)
+            Return Me.m_StartStation
         End Get
         Set(ByVal Value As Byte)
             ' Station 255 is rejected. The message is followed by Err.Raise, so the caller gets an
             ' exception and the old value stays.
             If (Value >= 0 And _
-                Value <= CInt(254)) Then
+                Value <= 254) Then
                 Me.m_StartStation = Value
             Else
                 MessageBox.Show("Error! Property StationNo : Out Of Range.", strErrTitle, MessageBoxButtons.OK)
@@ -74,11 +74,11 @@ Public Class clsDataScanOption
     End Property
     Public Property StopStationNo() As Byte
         Get
-            Return (Me.m_StopStation)
+            Return Me.m_StopStation
         End Get
         Set(ByVal Value As Byte)
             If (Value >= 0 And _
-                Value <= CInt(254)) Then
+                Value <= 254) Then
                 Me.m_StopStation = Value
             Else
                 MessageBox.Show("Error! Property StationNo : Out Of Range.", strErrTitle, MessageBoxButtons.OK)
@@ -93,9 +93,8 @@ Public Class clsDataScanOption
             Me.m_MinStation = Me.m_StartStation
             Me.m_MaxStation = Me.m_StopStation
         Else
-            Dim curTemp As Byte = Me.m_StartStation
             Me.m_MinStation = Me.m_StopStation
-            Me.m_MaxStation = curTemp
+            Me.m_MaxStation = Me.m_StartStation
         End If
     End Sub
     Public Sub New()

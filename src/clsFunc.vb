@@ -33,7 +33,7 @@ Namespace utils
             ' yields "00".
             SumNot2 = Convert.ToString(SumNot, 2).PadLeft(8, "0"c)
             intSumNot = Convert.ToByte(SumNot2.Substring(SumNot2.Length - 8), 2)
-            Return Convert.ToString(Hex(intSumNot)).PadLeft(2, "0")
+            Return Hex(intSumNot).PadLeft(2, "0"c)
         End Function
 
         ''' <summary>

@@ -96,8 +96,7 @@ Public Class frmConnect
         ' overflow on its final increment. Hex(10) gives "A", which is listed as "0A".
         Dim i As Byte
         For i = 0 To 254
-            Dim tmp As String = Hex(i).PadLeft(2, "0")
-            Me.cmbStation.Items.Add(tmp)
+            Me.cmbStation.Items.Add(Hex(i).PadLeft(2, "0"))
         Next
 
     End Sub

@@ -40,26 +40,26 @@ Partial Public Class frmMain
                 ' A station of -1 means none was passed, so the saved port.StationNo is used.
                 If intStation <> -1 Then 'Stationno != -1
                     If strType = "R" Then 'Read
-                        strOut = "#" & Hex(intStation).ToString.PadLeft(2, "0"c) & "RREG" & strOut
+                        strOut = "#" & Hex(intStation).PadLeft(2, "0"c) & "RREG" & strOut
                     ElseIf strType = "W" Then 'Write
-                        strOut = "#" & Hex(intStation).ToString.PadLeft(2, "0"c) & "WREG" & strOut & clsFunc.CheckSum(strOut)
+                        strOut = "#" & Hex(intStation).PadLeft(2, "0"c) & "WREG" & strOut & clsFunc.CheckSum(strOut)
                     Else
                         If strOut.Substring(0, 1) = "W" Then
-                            strOut = "#" & Hex(intStation).ToString.PadLeft(2, "0"c) & strOut & clsFunc.CheckSum(strOut.Substring(4)) ' Cut Position W0102 To 0102
+                            strOut = "#" & Hex(intStation).PadLeft(2, "0"c) & strOut & clsFunc.CheckSum(strOut.Substring(4)) ' Cut Position W0102 To 0102
                         Else
-                            strOut = "#" & Hex(intStation).ToString.PadLeft(2, "0"c) & strOut
+                            strOut = "#" & Hex(intStation).PadLeft(2, "0"c) & strOut
                         End If
                     End If
                 Else
                     If strType = "R" Then 'Read
-                        strOut = "#" & Hex(port.StationNo).ToString.PadLeft(2, "0"c) & "RREG" & strOut
+                        strOut = "#" & Hex(port.StationNo).PadLeft(2, "0"c) & "RREG" & strOut
                     ElseIf strType = "W" Then 'Write
-                        strOut = "#" & Hex(port.StationNo).ToString.PadLeft(2, "0"c) & "WREG" & strOut & clsFunc.CheckSum(strOut)
+                        strOut = "#" & Hex(port.StationNo).PadLeft(2, "0"c) & "WREG" & strOut & clsFunc.CheckSum(strOut)
                     Else
                         If strOut.Substring(0, 1) = "W" Then
-                            strOut = "#" & Hex(port.StationNo).ToString.PadLeft(2, "0"c) & strOut & clsFunc.CheckSum(strOut.Substring(4)) ' Cut Position W0102 To 0102
+                            strOut = "#" & Hex(port.StationNo).PadLeft(2, "0"c) & strOut & clsFunc.CheckSum(strOut.Substring(4)) ' Cut Position W0102 To 0102
                         Else
-                            strOut = "#" & Hex(port.StationNo).ToString.PadLeft(2, "0"c) & strOut
+                            strOut = "#" & Hex(port.StationNo).PadLeft(2, "0"c) & strOut
                         End If
                     End If
                 End If
@@ -221,26 +221,26 @@ Partial Public Class frmMain
             ElseIf frmConnect1.cmbTypCon.SelectedIndex = 1 Then 'RS485
                 If intStation <> -1 Then 'Stationno != -1
                     If strType = "R" Then 'Read
-                        strOut = "#" & Hex(intStation).ToString.PadLeft(2, "0"c) & "RREG" & strOut
+                        strOut = "#" & Hex(intStation).PadLeft(2, "0"c) & "RREG" & strOut
                     ElseIf strType = "W" Then 'Write
-                        strOut = "#" & Hex(intStation).ToString.PadLeft(2, "0"c) & "WREG" & strOut & clsFunc.CheckSum(strOut)
+                        strOut = "#" & Hex(intStation).PadLeft(2, "0"c) & "WREG" & strOut & clsFunc.CheckSum(strOut)
                     Else
                         If strOut.Substring(0, 1) = "W" Then
-                            strOut = "#" & Hex(intStation).ToString.PadLeft(2, "0"c) & strOut & clsFunc.CheckSum(strOut.Substring(4)) ' Cut Position W0102 To 0102
+                            strOut = "#" & Hex(intStation).PadLeft(2, "0"c) & strOut & clsFunc.CheckSum(strOut.Substring(4)) ' Cut Position W0102 To 0102
                         Else
-                            strOut = "#" & Hex(intStation).ToString.PadLeft(2, "0"c) & strOut
+                            strOut = "#" & Hex(intStation).PadLeft(2, "0"c) & strOut
                         End If
                     End If
                 Else
                     If strType = "R" Then 'Read
-                        strOut = "#" & Hex(port.StationNo).ToString.PadLeft(2, "0"c) & "RREG" & strOut
+                        strOut = "#" & Hex(port.StationNo).PadLeft(2, "0"c) & "RREG" & strOut
                     ElseIf strType = "W" Then 'Write
-                        strOut = "#" & Hex(port.StationNo).ToString.PadLeft(2, "0"c) & "WREG" & strOut & clsFunc.CheckSum(strOut)
+                        strOut = "#" & Hex(port.StationNo).PadLeft(2, "0"c) & "WREG" & strOut & clsFunc.CheckSum(strOut)
                     Else
                         If strOut.Substring(0, 1) = "W" Then
-                            strOut = "#" & Hex(port.StationNo).ToString.PadLeft(2, "0"c) & strOut & clsFunc.CheckSum(strOut.Substring(4)) ' Cut Position W0102 To 0102
+                            strOut = "#" & Hex(port.StationNo).PadLeft(2, "0"c) & strOut & clsFunc.CheckSum(strOut.Substring(4)) ' Cut Position W0102 To 0102
                         Else
-                            strOut = "#" & Hex(port.StationNo).ToString.PadLeft(2, "0"c) & strOut
+                            strOut = "#" & Hex(port.StationNo).PadLeft(2, "0"c) & strOut
                         End If
                     End If
                 End If
@@ -406,7 +406,6 @@ Partial Public Class frmMain
 
     Private Function ScanBaudRateManual() As Boolean
 
-        Dim strCmd As String
         Dim strReturn As String
 
         If SaveInitialControl() = False Then
@@ -421,10 +420,9 @@ Partial Public Class frmMain
         End If
 
         '/// Check Command
-        strCmd = "X"
         ' The module counts as connected only if command "X" returns "OK" within 200 ms. Otherwise
         ' the port is closed again.
-        strReturn = SendCommand("", strCmd, , 200)
+        strReturn = SendCommand("", "X", , 200)
         If strReturn = "OK" Then
             Call ShowTssl("Connect Module Successful.")
             Return True
@@ -469,7 +467,7 @@ Partial Public Class frmMain
         Try
             Dim aiSetting As AnalogInput = data.Ai
             '/// Setting: Sensor
-            Me.cmbAiType.SelectedIndex = CByte(data.Ai(clsAiData.enmTypeMode.Display)) 'CByte is change datatype to Byte
+            Me.cmbAiType.SelectedIndex = data.Ai(clsAiData.enmTypeMode.Display)
             Me.txtAiName.Text = data.Ai.Name
             Me.txtAiUnit.Text = data.Ai.Unit
             Me.txtAiMaxIn.Text = aiSetting.MaxInStr

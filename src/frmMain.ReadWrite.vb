@@ -608,9 +608,9 @@ Partial Public Class frmMain
         If strMode = "R" Then
             For countRead As Integer = 1 To intReadTime
                 If countRead = intReadTime And intRemain <> 0 Then
-                    strText = SendCommand(strMode, Hex(intAddress + intCrop * (countRead - 1)).ToString.PadLeft(4, "0"c) & Hex(intRemain).ToString.PadLeft(4, "0"c), -1, -1)
+                    strText = SendCommand(strMode, Hex(intAddress + intCrop * (countRead - 1)).PadLeft(4, "0"c) & Hex(intRemain).PadLeft(4, "0"c), -1, -1)
                 Else
-                    strText = SendCommand(strMode, Hex(intAddress + intCrop * (countRead - 1)).ToString.PadLeft(4, "0"c) & Hex(intCrop).ToString.PadLeft(4, "0"c), -1, -1)
+                    strText = SendCommand(strMode, Hex(intAddress + intCrop * (countRead - 1)).PadLeft(4, "0"c) & Hex(intCrop).PadLeft(4, "0"c), -1, -1)
                 End If
 
                 ' A read stops at the first empty reply and drops the pieces already received.
@@ -623,10 +623,10 @@ Partial Public Class frmMain
         ElseIf strMode = "W" Then
             For countWrite As Integer = 1 To intReadTime
                 If countWrite = intReadTime And intRemain <> 0 Then
-                    strSendCommand = Hex(intAddress + intCrop * (countWrite - 1)).ToString.PadLeft(4, "0"c) & Hex(intRemain).ToString.PadLeft(4, "0"c) & strWriteData.Substring((countWrite - 1) * intCrop * 2, intRemain * 2)
+                    strSendCommand = Hex(intAddress + intCrop * (countWrite - 1)).PadLeft(4, "0"c) & Hex(intRemain).PadLeft(4, "0"c) & strWriteData.Substring((countWrite - 1) * intCrop * 2, intRemain * 2)
                     strText = SendCommand(strMode, strSendCommand, -1, -1)
                 Else
-                    strSendCommand = Hex(intAddress + intCrop * (countWrite - 1)).ToString.PadLeft(4, "0"c) & Hex(intCrop).ToString.PadLeft(4, "0"c) & strWriteData.Substring((countWrite - 1) * intCrop * 2, intCrop * 2)
+                    strSendCommand = Hex(intAddress + intCrop * (countWrite - 1)).PadLeft(4, "0"c) & Hex(intCrop).PadLeft(4, "0"c) & strWriteData.Substring((countWrite - 1) * intCrop * 2, intCrop * 2)
                     strText = SendCommand(strMode, strSendCommand, -1, -1)
                 End If
 

@@ -70,7 +70,6 @@ Public Class frmScan
         Dim i As Integer
         Dim StationNoValue As Integer
         Dim strval As String
-        Dim strComand As String
         Dim objPortConfig As New PortConfig
         Dim frmSelectStation1 As New frmSelectStation
 
@@ -105,9 +104,8 @@ Public Class frmScan
                     'Update Porgress Bar Name
                     tssl1.Text = "Scan :  Station = " & Hex(StationNoValue).PadLeft(2, "0"c) & " , BaudRate = " & frmConnect1.cmbBaudRate.Items(BaudRateIndex).ToString & " , Data =" & objPortConfig.DataBitStr & " , Parity = " & objPortConfig.ParityStr & " , StopBit =" & objPortConfig.StopBitStr
 
-                    strComand = "X"
                     'send command 
-                    strval = frmMain.SendCommand("", strComand, StationNoValue, 200)
+                    strval = frmMain.SendCommand("", "X", StationNoValue, 200)
                     ' The scan blocks the UI thread. This lets the Abort click and the picture
                     ' timer run, and without it the abort check below never sees Abort.
                     Application.DoEvents()
@@ -175,9 +173,8 @@ Public Class frmScan
                     'Update Porgress Bar Name
                     tssl1.Text = "Scan :  Station = " & Hex(StationNoValue).PadLeft(2, "0"c) & " , BaudRate = " & frmConnect1.cmbBaudRate.Items(BaudRateIndex).ToString & " , Data =" & objPortConfig.DataBitStr & " , Parity = " & objPortConfig.ParityStr & " , StopBit =" & objPortConfig.StopBitStr
 
-                    strComand = "X"
                     'send command 
-                    strval = frmMain.SendCommand("", strComand, StationNoValue, 200)
+                    strval = frmMain.SendCommand("", "X", StationNoValue, 200)
                     Application.DoEvents()
                     'Check Abort
                     If Me.DialogResult = System.Windows.Forms.DialogResult.Abort Then
