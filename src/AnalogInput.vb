@@ -292,7 +292,7 @@ Public Class AnalogInput
     Public Overrides Sub SetDefault()
         ' Stored codes 20 to 22 are the group that module numbers 60 to 62 map to. Only these get
         ' a terminator of 250.
-        If CByte(m_Type) >= 20 And CByte(m_Type) <= 22 Then
+        If m_Type >= enmAiType.MilliAmp4To20 And m_Type <= enmAiType.MilliAmp0To40 Then
             m_Rterminator = 250
         Else
             m_Rterminator = 0

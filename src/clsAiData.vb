@@ -564,8 +564,8 @@ Public Class clsAiData
         Me.MinScal = SelectAiCmb(Me.m_Type).min
         ' Only the mA types (20 to 22) get a 250 Ohm terminator. For example, 4 - 20mA across 250
         ' Ohm gives 1 to 5 V.
-        If (CByte(Me.m_Type) >= 20 And _
-            CByte(Me.m_Type) <= 22) Then
+        If (Me.m_Type >= enmAiType.MilliAmp4To20 And _
+            Me.m_Type <= enmAiType.MilliAmp0To40) Then
             Me.m_Rterminator = 250.0F
         Else
             Me.m_Rterminator = 0.0F

@@ -14,7 +14,7 @@ Public Class frmConnect
     ''' enlarged to fit it.
     ''' </summary>
     Private Sub cmbTypCon_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTypCon.SelectedIndexChanged
-        If (Me.cmbTypCon.SelectedIndex = 1) Then
+        If (Me.cmbTypCon.SelectedIndex = PortConfig.enmTypCon.Serial) Then
             Me.Size = New Size(476, 348)
             Me.gpbComm.Visible = True
         Else
@@ -281,7 +281,7 @@ Public Class frmConnect
 
     Private Sub btnScan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnScan.Click
         ' Only a serial connection needs a port chosen before scanning.
-        If (Me.cmbTypCon.SelectedIndex = 1 And Me.cmbComm.SelectedIndex = -1) Then
+        If (Me.cmbTypCon.SelectedIndex = PortConfig.enmTypCon.Serial And Me.cmbComm.SelectedIndex = -1) Then
             MessageBox.Show("Please Select Commport and Then Try Again.", "Warning! - " & frmMain.ProgramName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If

@@ -22,7 +22,7 @@ Partial Public Class frmMain
             ' RS-232 frames always use address FF. RS-485 frames use the station number as hex,
             ' padded to two digits, so station 10 gives "#0A...". Any other connection type sends
             ' strOut with no prefix.
-            If frmConnect1.cmbTypCon.SelectedIndex = 0 Then 'RS232
+            If frmConnect1.cmbTypCon.SelectedIndex = PortConfig.enmTypCon.USB Then 'RS232
                 If strType = "R" Then 'Read
                     strOut = "#FF" & "RREG" & strOut
                 ElseIf strType = "W" Then 'Write
@@ -36,7 +36,7 @@ Partial Public Class frmMain
                         strOut = "#FF" & strOut
                     End If
                 End If
-            ElseIf frmConnect1.cmbTypCon.SelectedIndex = 1 Then 'RS485
+            ElseIf frmConnect1.cmbTypCon.SelectedIndex = PortConfig.enmTypCon.Serial Then 'RS485
                 ' A station of -1 means none was passed, so the saved port.StationNo is used.
                 If intStation <> -1 Then 'Stationno != -1
                     If strType = "R" Then 'Read
@@ -206,7 +206,7 @@ Partial Public Class frmMain
         If SerialPort1.IsOpen = True Then
             '/// New code for send data 
             strOutput = Chr(13)
-            If frmConnect1.cmbTypCon.SelectedIndex = 0 Then 'RS232
+            If frmConnect1.cmbTypCon.SelectedIndex = PortConfig.enmTypCon.USB Then 'RS232
                 If strType = "R" Then 'Read
                     strOut = "#FF" & "RREG" & strOut
                 ElseIf strType = "W" Then 'Write
@@ -218,7 +218,7 @@ Partial Public Class frmMain
                         strOut = "#FF" & strOut
                     End If
                 End If
-            ElseIf frmConnect1.cmbTypCon.SelectedIndex = 1 Then 'RS485
+            ElseIf frmConnect1.cmbTypCon.SelectedIndex = PortConfig.enmTypCon.Serial Then 'RS485
                 If intStation <> -1 Then 'Stationno != -1
                     If strType = "R" Then 'Read
                         strOut = "#" & Hex(intStation).PadLeft(2, "0"c) & "RREG" & strOut

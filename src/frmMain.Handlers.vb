@@ -53,7 +53,7 @@ Partial Public Class frmMain
                     ElseIf SendCommand("W", "0001000155", -1, 3000) = "OK" Then
                         ' USB connection: the port is closed while the module reboots and reopened
                         ' after a fixed 20 s wait.
-                        If frmConnect1.cmbTypCon.SelectedIndex = 0 Then
+                        If frmConnect1.cmbTypCon.SelectedIndex = PortConfig.enmTypCon.USB Then
                             Try
                                 SerialPort1.Close()
                             Catch er As Exception When Err.Number = 57
@@ -445,7 +445,7 @@ Partial Public Class frmMain
             If SendCommand("W", "0001000155", -1, 3000) = "OK" Then
                 ' USB: close, wait 20 s, reopen with one retry. Serial: wait 3 s with the port
                 ' left open.
-                If frmConnect1.cmbTypCon.SelectedIndex = 0 Then
+                If frmConnect1.cmbTypCon.SelectedIndex = PortConfig.enmTypCon.USB Then
                     Try
                         SerialPort1.Close()
                     Catch er As Exception When Err.Number = 57
@@ -510,7 +510,7 @@ Partial Public Class frmMain
             If tsbCon.Text = "Connect" Then
                 ' The comm port check must come before the USB branch, so a serial connection with
                 ' no port selected never reaches ScanBaudRateManual.
-                If frmConnect1.cmbTypCon.SelectedIndex = 1 And frmConnect1.cmbComm.SelectedIndex = -1 Then
+                If frmConnect1.cmbTypCon.SelectedIndex = PortConfig.enmTypCon.Serial And frmConnect1.cmbComm.SelectedIndex = -1 Then
                     MessageBox.Show("Please Select Commport and Then Try Again.", _
                                     "Warning! - " & ProgramName, _
                                     MessageBoxButtons.OK, _
@@ -518,9 +518,9 @@ Partial Public Class frmMain
                     ' Exit Sub inside Try still runs Finally, so the panel and cursor are
                     ' restored.
                     Exit Sub
-                ElseIf frmConnect1.cmbTypCon.SelectedIndex = 0 Then
+                ElseIf frmConnect1.cmbTypCon.SelectedIndex = PortConfig.enmTypCon.USB Then
                     If Not OpenUSBPort() Then Exit Sub
-                ElseIf frmConnect1.cmbTypCon.SelectedIndex = 1 AndAlso frmConnect1.cmbStation.Text = "" Then
+                ElseIf frmConnect1.cmbTypCon.SelectedIndex = PortConfig.enmTypCon.Serial AndAlso frmConnect1.cmbStation.Text = "" Then
                     MessageBox.Show("Station Incorrect. Please Insert Station and then Try again.", _
                                     "Warning! - " & ProgramName, _
                                     MessageBoxButtons.OK, _

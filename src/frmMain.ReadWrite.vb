@@ -457,7 +457,7 @@ Partial Public Class frmMain
                         strw.WriteLine(vbCrLf & "[AiCFG]")
                         strw.WriteLine("Number=1")
                         strw.WriteLine(vbCrLf & "[Ai1]")
-                        strw.Write("Type=") : strw.WriteLine(CType(.Type(1), Integer))
+                        strw.Write("Type=") : strw.WriteLine(CType(.Type(clsAiData.enmTypeMode.Direct), Integer))
                         strw.Write("Name=") : strw.WriteLine(clsFunc.EnCodeStr(.Name))
                         strw.Write("Unit=") : strw.WriteLine(clsFunc.EnCodeStr(.Unit))
                         strw.Write("Point=") : strw.WriteLine(CType(.Point, Integer))
