@@ -1,6 +1,6 @@
 ''' <summary>
-''' The jobs that talk to the module, on the stand-in the start script runs behind COM3 (USB) and
-''' COM1 (RS-485, station 01), with an input signal of 12 and an ambient temperature of 25.
+''' What the program does with the module, on the stand-in the start script runs behind COM3
+''' (USB) and COM1 (RS-485, station 01), with an input signal of 12 and an ambient temperature of 25.
 ''' </summary>
 Public Class ModuleTests
     <Fact>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The rules of the frames and files the jobs rest on: checksum, hex conversions, the settings files.
+''' The rules of the frames and files the program rests on: checksum, hex conversions, the settings files.
 ''' </summary>
 Public Class RuleTests
     <Fact>
