@@ -28,12 +28,10 @@ Partial Public Class frmMain
         InitializeComponent()
 
         Dim i As Byte
-        Dim strDix As String
         ' The entries run from "00" to "FE". Raising the bound to 255 would overflow the Byte
         ' counter on its final step.
         For i = 0 To 254
-            strDix = Hex(i).PadLeft(2, "0"c)
-            cmbSetStation.Items.Add(strDix)
+            cmbSetStation.Items.Add(Hex(i).PadLeft(2, "0"c))
         Next
         data.Ai.DefineNud(nudAiPoint)
         With data
